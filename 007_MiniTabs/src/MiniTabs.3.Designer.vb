@@ -1,0 +1,49 @@
+Partial Class MiniTabs
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents genOADryBulbS As System.Windows.Forms.TextBox
+    Public WithEvents genOADryBulbW As System.Windows.Forms.TextBox
+    Public WithEvents genOADryBulbUnit As System.Windows.Forms.ComboBox
+    Public WithEvents genOAAirFlowS As System.Windows.Forms.TextBox
+    Public WithEvents genOAAirFlowW As System.Windows.Forms.TextBox
+    Public WithEvents genOAAirflowUnit As System.Windows.Forms.ComboBox
+    Public WithEvents whParallelFlow As System.Windows.Forms.CheckBox
+    Public WithEvents HPSym As System.Windows.Forms.CheckBox
+    Public WithEvents HPParallel As System.Windows.Forms.CheckBox
+    Public WithEvents HPStainlessFrame As System.Windows.Forms.CheckBox
+    Public WithEvents HPCoatingES As System.Windows.Forms.CheckBox
+    Public WithEvents HPCoatingSS As System.Windows.Forms.CheckBox
+    Public WithEvents HPSymElength As System.Windows.Forms.TextBox
+    Public WithEvents HPTubeFace As System.Windows.Forms.TextBox
+    Public WithEvents HPTilt As System.Windows.Forms.CheckBox
+    Public WithEvents HPSymSlength As System.Windows.Forms.TextBox
+    Public WithEvents HPTiltAngle As System.Windows.Forms.TextBox
+    Public WithEvents USSpaceBetween As System.Windows.Forms.TextBox
+    Public WithEvents USSpaceBetweenUnit As System.Windows.Forms.ComboBox
+    Public WithEvents USStainlessFrame As System.Windows.Forms.CheckBox
+    Public WithEvents USCoating As System.Windows.Forms.CheckBox
+    Public WithEvents USFinslengthUnit As System.Windows.Forms.ComboBox
+    Public WithEvents USTubeFace As System.Windows.Forms.TextBox
+    Friend WithEvents txtPlateDescription As System.Windows.Forms.Label
+    Public WithEvents PLSpecified As System.Windows.Forms.CheckBox
+    Public WithEvents PLRecirculation As System.Windows.Forms.CheckBox
+    Public WithEvents PLHorizontal As System.Windows.Forms.CheckBox
+    Public WithEvents PLCoating As System.Windows.Forms.CheckBox
+    Public WithEvents PLBypassWidth As System.Windows.Forms.TextBox
+    Public WithEvents PLBypassWidthUnit As System.Windows.Forms.ComboBox
+    Public WithEvents PLSpacingUnit As System.Windows.Forms.ComboBox
+    Public WithEvents PLESideUnit As System.Windows.Forms.ComboBox
+    Public WithEvents PLSSideUnit As System.Windows.Forms.ComboBox
+    Public WithEvents PLHeightUnit As System.Windows.Forms.ComboBox
+    Public WithEvents cboPlateType As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Public WithEvents PLHeight As System.Windows.Forms.ComboBox
+    Public WithEvents PLESide As System.Windows.Forms.ComboBox
+    Public WithEvents PLSpacing As System.Windows.Forms.ComboBox
+    Public WithEvents PLSSide As System.Windows.Forms.ComboBox
+    Public WithEvents USFinslength As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class MiniTabs
+    Inherits System.Windows.Forms.UserControl
+
+    Public WithEvents HPFinslength As System.Windows.Forms.ComboBox
+    Public WithEvents HPFinslengthUnit As System.Windows.Forms.ComboBox
+    Public WithEvents HPFinsIn As System.Windows.Forms.ComboBox
+    Public WithEvents USFinsIn As ComboBox
+    Public WithEvents USElevation As TextBox
+    Public WithEvents USElevationUnit As ComboBox
+    Public WithEvents USRAHumidity As TextBox
+    Public WithEvents USRADryBulb As TextBox
+    Public WithEvents USRADryBulbUnit As ComboBox
+    Public WithEvents USOAHumidity As TextBox
+    Public WithEvents USOADryBulb As TextBox
+    Public WithEvents USOADryBulbUnit As ComboBox
+    Public WithEvents USOAAirFlow As TextBox
+    Public WithEvents USOAAirflowUnit As ComboBox
+    Public WithEvents USStdFlow As CheckBox
+    Public WithEvents genRAHumidityUnit As ComboBox
+    Public WithEvents genOAHumidityUnit As ComboBox
+    Public WithEvents USRAHumidityUnit As ComboBox
+    Public WithEvents USOAHumidityUnit As ComboBox
+    Public WithEvents whSensibleOnly As RadioButton
+    Public WithEvents whTotal As RadioButton
+    Public WithEvents whDiameter As ComboBox
+    Public WithEvents HPSymSpecified As CheckBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents Label49 As Label
+    Public WithEvents PLBypassS As RadioButton
+    Public WithEvents PLMiddleChk As RadioButton
+    Public WithEvents PLSideChk As RadioButton
+    Public WithEvents PLBypassE As RadioButton
+    Friend WithEvents Button1 As Button
+    Public WithEvents whRAStaticPressUnits As ComboBox
+    Public WithEvents whOAStaticPressUnits As ComboBox
+    Public WithEvents genT3StaticPressUnits As ComboBox
+    Public WithEvents genT1StaticPressUnits As ComboBox
+    Public WithEvents HPRows As NumericUpDown
+    Public WithEvents USRows As NumericUpDown
+    Public WithEvents USRAAirFlow As TextBox
+    Public WithEvents USRAAirflowUnit As ComboBox
+    Public WithEvents whCorrugation As ComboBox
+    Friend WithEvents Label28 As Label
+    Public WithEvents WhPurgeAngle As ComboBox
+    Friend WithEvents Label50 As Label
+    Public WithEvents WhRPM As TextBox
+    Public WithEvents PLLabSeal As CheckBox
+    Public WithEvents WheelTab1 As Panel
+End Class

@@ -1,0 +1,58 @@
+Partial Public Class MiniTabs
+    Inherits UserControl
+
+    Public WithEvents Panel1 As Panel
+    Public WithEvents PL_UL As CheckBox
+
+    Private Sub cboPlateType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPlateType.SelectedIndexChanged
+        ' Keeps its value between calls, so reselecting the plate already shown does nothing, not
+        ' even raising PlateSelChanged.
+        Static ElementPrecedent As String = ""
+
+        'Pour éliminer cette 1ere opération qui est un reset
+        If ElementPrecedent <> cboPlateType.SelectedItem Then
+            SomethingChanged(sender, e)
+            FillDefaultValues()
+            ' The descriptions follow the list order, with the first item at Choose index 1. With
+            ' no selection (index -1), Choose(0) gives Nothing.
+            txtPlateDescription.Text = Choose(cboPlateType.SelectedIndex + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", _
+                "Counterflow Enthalpy core ICCO1", "Milazo Product", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Commercial Enthalpy core IPE6-IP", _
+                "Commercial Hybride core SAM", "Commercial Enthalpy core IPE6-PM")
+
+            Select Case cboPlateType.SelectedItem
+                ' PL_UL is only set in these two cases. Any other plate leaves its visibility as
+                ' it was.
+                Case "PHE500 & PHE500UL"
+                    PL_UL.Visible = (cboPlateType.SelectedItem = "PHE500 & PHE500UL")
+                Case "ICS1"
+                    PL_UL.Visible = (cboPlateType.SelectedItem = "ICS1")
+            End Select
+
+            PLCoating.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+
+            Button1.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            PLBypassS.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            Panel1.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+
+            PLSpecified.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+
+            PLBypassWidth.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            PLLabSeal.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            PLBypassWidthUnit.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            PLHorizontal.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
+            ' This must come after the Milazo line above, or that line would hide it again for
+            ' SAM.
+            If cboPlateType.SelectedItem = "SAM" Then
+                PLHorizontal.Visible = True
+            End If
+
+            ' Raised last, so handlers see the defaults and visibility already applied.
+            RaiseEvent PlateSelChanged(sender, cboPlateType.SelectedItem)
+
+        End If
+
+
+        ElementPrecedent = cboPlateType.SelectedItem
+
+    End Sub
+End Class
