@@ -974,10 +974,10 @@ L0:
             ' ComputedLength is an Integer. The text uses the current culture, so the cut only
             ' happens where '.' is the decimal separator; elsewhere CInt rounds the full
             ' value.
-            If InStr(1, Passes * Length, ".") = 0 Then
+            If InStr(1, CStr(Passes * Length), ".") = 0 Then
                 ComputedLength = CInt(Passes * Length) / 12
             Else
-                ComputedLength = CInt(Left(Passes * Length, InStr(1, Passes * Length, "."))) / 12
+                ComputedLength = CInt(Left(Passes * Length, InStr(1, CStr(Passes * Length), "."))) / 12
             End If
 
             TubeCount = NbrAir
