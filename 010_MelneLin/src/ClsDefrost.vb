@@ -1,7 +1,7 @@
 Public Class ClsDefrost
     Public ClsWhWINTER_D As New prjClsWheels.ClsWheel
     Public ClsPlateWINTER_D As New prjClsPlate.ClsPlate
-    Public ClsMilazoWINTER_D As New prjClsMilazo.ClsMilazo
+    Public ClsMilazoWINTER_D As New prjClsMilazo.ClsMilazo_heatex
     Public ClsPipeWINTER_D As New prjClsHeatPipe.ClsHeatPipe
 
     Public ClsConvert As New clsConvertion

@@ -8,7 +8,6 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Langue As String                                                                         'language variable containing language currently selected
 
     Public WithEvents btnRefreshEcono As System.Windows.Forms.PictureBox
 

@@ -31,7 +31,6 @@ Partial Public Class MainForm
     Public clsL As clsLanguages = New clsLanguages()          '[My.Resources.Resources_Languages]->[Language class]
 
     'Global language variable
-    Public Langue = ""                                        'Variable for the language name
 
     'Flags
     Dim RefreshEnabledHX1 As Boolean = False                  'Disable/Enable button ReCalculate of the Exchanger Data
@@ -42,7 +41,7 @@ Partial Public Class MainForm
     Dim HiglightBtn As Color = Color.FromArgb(100, 6, 35, 31) 'Color for Glass things.
 
     'Exchanger 1 / data from the product information. 
-    Dim Cls As ClsDraw = New ClsDraw
+    Friend Cls As ClsDraw = New ClsDraw
     Dim PriceUnHX1 As String = "$ US"                         'Currency $US
     ''' <summary>
     ''' Single holds about seven significant digits, so larger prices lose cents: 123456.78 is
@@ -56,26 +55,26 @@ Partial Public Class MainForm
 
     'MODEL NUMBER
     Dim ModelNo As String = ""                                'Unit Model Number
-    Dim ModelNumber As String = ""                            'Unit Model Number
+    Friend ModelNumber As String = ""                            'Unit Model Number
 
     'Classes Variables
-    Dim ClsCalculs As clsInterClass = New clsInterClass       'Transfer data between tabs
+    Friend ClsCalculs As clsInterClass = New clsInterClass       'Transfer data between tabs
 
     Dim RefreshClicked As Boolean = False                     'Refresh flag
     Dim SelectionChanged As Boolean = False                   'List selection change
 
     ' Variables/flags to validate if a project has been modified.
     Dim ProjectModified As Boolean = False
-    Dim ErrorPresentS As Boolean = False
-    Dim ErrorPresentW As Boolean = False
-    Dim ErrorPresentMsgS As String = ""
-    Dim ErrorPresentMsgW As String = ""
+    Friend ErrorPresentS As Boolean = False
+    Friend ErrorPresentW As Boolean = False
+    Friend ErrorPresentMsgS As String = ""
+    Friend ErrorPresentMsgW As String = ""
 
     'Variable used to add a delay on the evaluation and display processing.
     Dim EvalDelay As Integer = 0
 
     'Saving and loading variables.
-    Dim LoadFromFile As Boolean = False
+    Friend LoadFromFile As Boolean = False
     Dim LastFileName As String = ""
 
     'Menu Name of the last selected tab.
@@ -84,12 +83,12 @@ Partial Public Class MainForm
     Dim reg As Settings = New Settings()
     Dim LanguageChanged As Boolean = False
     Dim ClsConvert As clsConvertion = New clsConvertion()
-    Dim FileToLoadOnStartup As String = ""
+    Friend FileToLoadOnStartup As String = ""
     ''' <summary>
     ''' Seven flags; only the first and last start enabled, the rest stay off until set.
     ''' </summary>
     Dim TabsEnabled() As Boolean = {True, False, False, False, False, False, True}
-    Dim clsEcono As ClsEcono.ClsEconomics = New ClsEcono.ClsEconomics()
+    Friend clsEcono As ClsEcono.ClsEconomics = New ClsEcono.ClsEconomics()
     Dim VarCancelClosing As Boolean = False
     Dim SizeHeight As Integer = 0
     Dim SizeWidth As Integer = 0
@@ -303,7 +302,7 @@ Partial Public Class MainForm
         Me.dspTxtCurrencyHX1.Cursor = System.Windows.Forms.Cursors.Hand
         Me.dspTxtCurrencyHX1.Location = New System.Drawing.Point(777, 458)
         Me.dspTxtCurrencyHX1.Name = "dspTxtCurrencyHX1"
-        Me.dspTxtCurrencyHX1.SetCurrency = prjCurrencyBar.CurrencyBar.CurencyType.CAD
+        Me.dspTxtCurrencyHX1.SetCurrency = prjCurrencyBar.CurrencyBar.CurencyType.CA
         Me.dspTxtCurrencyHX1.Size = New System.Drawing.Size(72, 24)
         Me.dspTxtCurrencyHX1.TabIndex = 216
         '
@@ -372,7 +371,7 @@ Partial Public Class MainForm
         Me.MiniTabs1.Language = "En-US"
         Me.MiniTabs1.Location = New System.Drawing.Point(15, 89)
         Me.MiniTabs1.Name = "MiniTabs1"
-        Me.MiniTabs1.ProductType = MiniTabs.MiniTabs.ProdType.Summer
+        Me.MiniTabs1.ProductType = MiniTabs.MiniTabs.ProdType.Plate
         Me.MiniTabs1.SeasonLocked = True
         Me.MiniTabs1.Seasons = New String() {"SUMMER", "WINTER"}
         Me.MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer

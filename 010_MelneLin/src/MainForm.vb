@@ -16,7 +16,7 @@ Imports System.Threading
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Public Langue As String 'valeur du langage
+    Public Langue As String = "" 'valeur du langage
 
     Public SelectedTab As Integer 'onglet sélectionné
 

@@ -45,7 +45,7 @@ Public Class PrjWheel
     Public T3SPUnits As Integer
     Public StdFlow As Boolean
     Public whPurgeAngle As Integer
-    Public whDescicant As Integer
+    Public whDesiccant As Integer
 
     ''' <summary>
     ''' Leaves every field at its Visual Basic default: Nothing for strings, 0 for numbers and False
@@ -102,7 +102,7 @@ Public Class PrjWheel
         Me.T3SPUnits = T3SPUnits
         Me.StdFlow = StdFlow
         Me.whPurgeAngle = PurgeAngle
-        Me.whDescicant = Descicant
+        Me.whDesiccant = Descicant
         Me.whPassive = Passive
         Me.whCheckboxRPM = ChkRPM
         Me.whRPM = whRPM
@@ -430,7 +430,7 @@ End Class
 ''' </summary>
 Module ModDB
     'Compare Plate Fields
-    Public PlateFieldsArray As String() = {"Version", "Project", "Unit", "Client", "Quote", "Model", "ProductType", "plType", "plHeightUnit", "plHeight", "plS1Unit", "plS1", "plS2Unit", "plS2", "plSpacingUnit", "plSpacing", "plCoating", "plHorizontal", "plBypassSupply", "plBypassExaust", "PLMiddleChk", "PLSideChk", "plRecirc", "plBypass", "plSpecified", "plBypassWidth", "PLBypassUnit", "plLabSeal", "cfmUnitS", "cfmSS", "cfmSW", "DBUnitS", "DBSS", "DBSW", "HumsSS", "HumSW", "cfmUnitE", "cfmES", "cfmEW", "DBUnitE", "DBES", "DBEW", "HumsES", "HumEW", "HumUnit", "ElevationUnit", "Elevation", "T1SPUnits", "T3SPUnits", "EATR", "T1SP", "T3SP", "StdFlow", "cboLocation", "cboOperatingHour", "ECCoolingValue", "ECCoolingUnit", "ECHeatingValue", "ECHeatingUnit", "EECoolingValue", "EECoolingUnit", "EEHeatingValue", "EEHeatingUnit", "EEBlowerValue", "EEBlowerUnit", "EEMotorValue", "EEMotorUnit"}
+    Public PlateFieldsArray As String() = {"Version", "Project", "Unit", "Client", "Quote", "Model", "ProductType", "plType", "plHeightUnit", "plHeight", "plS1Unit", "plS1", "plS2Unit", "plS2", "plSpacingUnit", "plSpacing", "plCoating", "plHorizontal", "plBypassSupply", "plBypassExhaust", "PLMiddleChk", "PLSideChk", "plRecirc", "plBypass", "plSpecified", "plBypassWidth", "PLBypassUnit", "plLabSeal", "cfmUnitS", "cfmSS", "cfmSW", "DBUnitS", "DBSS", "DBSW", "HumsSS", "HumSW", "cfmUnitE", "cfmES", "cfmEW", "DBUnitE", "DBES", "DBEW", "HumsES", "HumEW", "HumUnit", "ElevationUnit", "Elevation", "T1SPUnits", "T3SPUnits", "EATR", "T1SP", "T3SP", "StdFlow", "cboLocation", "cboOperatingHour", "ECCoolingValue", "ECCoolingUnit", "ECHeatingValue", "ECHeatingUnit", "EECoolingValue", "EECoolingUnit", "EEHeatingValue", "EEHeatingUnit", "EEBlowerValue", "EEBlowerUnit", "EEMotorValue", "EEMotorUnit"}
     'Compare Heatpipe Fields
     Public HeatpipeFieldsArray As String() = {"Version", "Project", "Unit", "Client", "Quote", "Model", "ProductType", "hpFinLenUnit", "hpFinLen", "hpRows", "hpFinsIn", "hpCoatingSS", "hpCoatingES", "hpStainlessFrame", "hpParallel", "hpSym", "hpDefrostSetPoint", "hpExhaustLenUnit", "hpSupplyLenUnit", "hpSupplyLen", "hpExhaustLen", "hpTilt", "hpTiltDeg", "cfmUnitS", "cfmSS", "cfmSW", "DBUnitS", "DBSS", "DBSW", "cfmUnitE", "HumsSS", "HumSW", "cfmES", "cfmEW", "DBUnitE", "DBES", "DBEW", "HumUnit", "HumsES", "HumEW", "ElevationUnit", "Elevation", "hpTubeface", "T1SPUnits", "T3SPUnits", "EATR", "T1SP", "T3SP", "StdFlow", "HPDP", "HPVert", "cboLocation", "cboOperatingHour", "ECCoolingValue", "ECCoolingUnit", "ECHeatingValue", "ECHeatingUnit", "EECoolingValue", "EECoolingUnit", "EEHeatingValue", "EEHeatingUnit", "EEBlowerValue", "EEBlowerUnit", "EEMotorValue", "EEMotorUnit"}
     'Compare UShape Fields
@@ -497,7 +497,7 @@ New Search("DBUnitE", "genRADryBulbUnit"),
 New Search("HumUnit", "genRAHumidityUnit"),
 New Search("ElevationUnit", "genElevationUnit"),
 New Search("Elevation", "genElevation"),
-New Search("genT1StaticPressUnits", "T1SPUnits"),
+New Search("T1SPUnits", "genT1StaticPressUnits"),
 New Search("T3SPUnits", "genT3StaticPressUnits"),
 New Search("EATR", "genEATR_OACF"),
 New Search("T1SP", "genT1StaticPress"),
@@ -631,4 +631,57 @@ New Search("whPassive", "whPassive")
             NewName = N
         End Sub
     End Structure
+
+    ''' <summary>
+    ''' The saved fields of a product (1 plate, 2 wheel, 3 heat pipe, 4 wrap-around), the record whose
+    ''' name a project file's root element takes, and the map from saved names to control names.
+    ''' </summary>
+    Public Function FieldsOf(ByVal Product As Integer) As String()
+        Return Choose(Product, PlateFieldsArray, WheelFieldsArray, HeatpipeFieldsArray, UShapeFieldsArray)
+    End Function
+
+    Public Function RecordOf(ByVal Product As Integer) As String
+        Return Choose(Product, GetType(PrjPlate), GetType(PrjWheel), GetType(PrjHeatPipe), GetType(PrjUShape)).Name
+    End Function
+
+    ''' <summary>
+    ''' The control that holds a saved field, or Nothing. A name that the map does not hold is the
+    ''' control's own name. The defrost inputs are those of the Defrost tab, the economy inputs those
+    ''' of the Economy tab.
+    ''' </summary>
+    Public Function FieldControl(ByVal Field As String, ByVal Product As Integer) As Control
+        Dim Name As String = Field
+        For Each Item As Search In IIf(Product = 4, SearchNameUS, SearchName)
+            If Item.OldName = Field Then
+                Name = Item.NewName
+                Exit For
+            End If
+        Next
+        Dim Holder As Control = frm
+        If frm.MiniTabsPlain2.Controls.Find(Name, True).Length > 0 Then
+            Holder = IIf(Name Like "*Def*" Or Name Like "Chk_*", frm.MiniTabsPlain2, frm.MiniTabsPlain1)
+        End If
+        Dim Found() As Control = Holder.Controls.Find(Name, True)
+        If Found.Length = 0 Then Return Nothing
+        Return Found(0)
+    End Function
+
+    Public Function FieldValue(ByVal Ctl As Control) As String
+        If TypeOf Ctl Is CheckBox Then Return CType(Ctl, CheckBox).Checked.ToString
+        If TypeOf Ctl Is RadioButton Then Return CType(Ctl, RadioButton).Checked.ToString
+        Return Ctl.Text
+    End Function
+
+    Public Sub SetFieldValue(ByVal Ctl As Control, ByVal Value As String)
+        If TypeOf Ctl Is CheckBox Then
+            CType(Ctl, CheckBox).Checked = CBool(Value)
+        ElseIf TypeOf Ctl Is RadioButton Then
+            CType(Ctl, RadioButton).Checked = CBool(Value)
+        ElseIf TypeOf Ctl Is ComboBox AndAlso CType(Ctl, ComboBox).FindStringExact(Value) >= 0 Then
+            CType(Ctl, ComboBox).SelectedIndex = CType(Ctl, ComboBox).FindStringExact(Value)
+        Else
+            Ctl.Text = Value
+        End If
+    End Sub
+
 End Module

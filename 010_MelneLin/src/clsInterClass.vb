@@ -21,9 +21,9 @@ Partial Public Class clsInterClass
     Public ClsPlateWINTER As New prjClsPlate.ClsPlate
     Public ClsPlateWINTER_Defrost As New prjClsPlate.ClsPlate
 
-    Public ClsMilazoSUMMER As New prjClsMilazo.ClsMilazo
-    Public ClsMilazoWINTER As New prjClsMilazo.ClsMilazo
-    Public ClsMilazoWINTER_Defrost As New prjClsMilazo.ClsMilazo
+    Public ClsMilazoSUMMER As New prjClsMilazo.ClsMilazo_heatex
+    Public ClsMilazoWINTER As New prjClsMilazo.ClsMilazo_heatex
+    Public ClsMilazoWINTER_Defrost As New prjClsMilazo.ClsMilazo_heatex
 
     Public PriceUnHX1 As String = "$ US"
     Public PriceHX1 As Single = 0

@@ -1,0 +1,33 @@
+Option Strict On
+Option Explicit On
+
+
+Namespace My
+
+    'NOTE: This file is auto-generated; do not modify it directly.  To make changes,
+    ' or if you encounter build errors in this file, go to the Project Designer
+    ' (go to Project Properties or double-click the My Project node in
+    ' Solution Explorer), and make changes on the Application tab.
+    '
+    Partial Friend Class MyApplication
+
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
+        Public Sub New()
+            MyBase.New(Global.Microsoft.VisualBasic.ApplicationServices.AuthenticationMode.Windows)
+            Me.IsSingleInstance = false
+            Me.EnableVisualStyles = true
+            Me.SaveMySettingsOnExit = true
+            Me.ShutDownStyle = Global.Microsoft.VisualBasic.ApplicationServices.ShutdownMode.AfterMainFormCloses
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.MelneLin.MainForm
+            ' The classes that reach the form through modMain.frm and those that use the default
+            ' instance must see the same form; a project file given on the command line is opened
+            ' by Timer1_Tick once the form has loaded.
+            modMain.frm = Global.MelneLin.MainForm
+            If Me.CommandLineArgs.Count > 0 Then modMain.frm.FileToLoadOnStartup = Me.CommandLineArgs(0)
+        End Sub
+    End Class
+End Namespace
