@@ -27,7 +27,7 @@ Public Class ClsDefrost
             ' One unit selector serves both supply and exhaust static pressure. Index 0 takes the
             ' text as Pa.
             .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-            .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+            .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
             .AsPurge = frm.MiniTabs1.whPurge.Checked
             .IsSensible = frm.MiniTabs1.whSensibleOnly.Checked
             .Parallel = frm.MiniTabs1.whParallelFlow.Checked
@@ -96,7 +96,7 @@ Public Class ClsDefrost
             .cfms = Choose(frm.MiniTabs1.genOAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genOAAirFlowW.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genOAAirFlowW.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genOAAirFlowW.Text)) 'In CFM
             .cfme = Choose(frm.MiniTabs1.genRAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genRAAirFlowW.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genRAAirFlowW.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genRAAirFlowW.Text)) 'In CFM
             .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-            .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+            .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
             Dim POext As Double
             If .Elevation > 0 Or .Elevation < 0 Then
                 POext = 101325 * (1 - 2.25577 * (10 ^ -5) * .Elevation) ^ (5.2559)
@@ -157,7 +157,7 @@ Public Class ClsDefrost
         Else
             With ClsMilazoWINTER_D
                 .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-                .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+                .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
 
                 Dim Model As String = .Model
                 If .Err = True Then

@@ -21,7 +21,19 @@ Partial Public Class MainForm
     End Function
 
     Private Sub btnRefreshHX1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnRefreshHX1.MouseUp
-        If e.Button <> MouseButtons.Left Then Exit Sub
+        If e.Button <> MouseButtons.Left Or ProductTypeHX1.SelectedIndex < 1 Then Exit Sub
+
+        ' An evaluation licence shows its result only after EvalDelay seconds.
+        If EvalDelay > 0 Then
+            RefreshClicked = True
+            Tab1Background.Refresh()
+            Dim Ready As Date = Now.AddSeconds(EvalDelay)
+            While Now < Ready
+                Application.DoEvents()
+                System.Threading.Thread.Sleep(50)
+            End While
+            RefreshClicked = False
+        End If
 
         Select Case ProductTypeHX1.SelectedIndex
             Case clsInterClass.SelectedType.Plate
@@ -32,19 +44,23 @@ Partial Public Class MainForm
                 ClsCalculs.CalculPipes(False)
             Case clsInterClass.SelectedType.U_Shaped
                 ClsCalculs.CalculPipes(True)
-            Case Else
-                Exit Sub
         End Select
+        SelectionChanged = False
 
         ' A selection, in one season at least, enables what works on it.
         Dim Selected As Boolean = Not (ErrorPresentS And ErrorPresentW)
+        If Selected And WithPrice Then RepriceSelection()
         ButtonBar1.MeasureEnabled = Selected
         ButtonBar1.PrintEnabled = Selected
         btnQuoteHx1.Enabled = Selected
+        btnProdInfoHX1.Enabled = Selected
         btnDimensions.Enabled = Selected
         btnDimensions.Image = IIf(Selected, My.Resources.DimensionActive1, My.Resources.DimensionDisabled)
         btnRefreshFrost.Enabled = Selected
         btnRefreshEcono.Enabled = Selected
+        dspTxtPriceHX1.Visible = Selected And WithPrice
+        dspTxtCurrencyHX1.Visible = Selected And WithPrice
+        OptionsHX1.Visible = Selected And WithPrice
 
         Tab1Background.Invalidate()
     End Sub
@@ -60,12 +76,133 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub Tab1Background_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Tab1Background.Paint
-        ' The sheet is drawn once a refresh has laid it out for a product.
-        If Cls.TabFooterDetails Is Nothing Or ProductTypeHX1.SelectedIndex < 1 Then Exit Sub
-
-        Dim Img As Bitmap = Choose(ProductTypeHX1.SelectedIndex, My.Resources.PlateExchanger, My.Resources.Wheel, My.Resources.Heatpipe, My.Resources.WrapAround)
         Dim Txt() As String = {clsL.ReadValue(Langue.ToUpper, 10), clsL.ReadValue(Langue.ToUpper, 22), clsL.ReadValue(Langue.ToUpper, 23)}
-        Cls.DrawIt(e.Graphics, Img, ClsCalculs.Defrost, Txt, False, ProductTypeHX1.SelectedIndex = clsInterClass.SelectedType.Wheel, MiniTabs1.PL_UL.Checked And ProductTypeHX1.SelectedIndex = clsInterClass.SelectedType.Plate, False)
+        Dim Laid As Boolean = Cls.TabTitles IsNot Nothing AndAlso Cls.TabTitles(1).FontSize > 0
+        Dim ErrorMsg As String = IIf(ClsCalculs.VarSeason = 1, IIf(ErrorPresentS, ErrorPresentMsgS, ""), IIf(ErrorPresentW, ErrorPresentMsgW, ""))
+
+        If RefreshClicked Then
+            Cls.DrawLoading(e.Graphics, clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.MsgEvaluation), clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.MsgPleaseWait))
+        ElseIf ErrorMsg <> "" And Laid Then
+            Cls.DrawError(e.Graphics, My.Resources._Error, ErrorMsg)
+        ElseIf ErrorMsg <> "" Then
+            Cls.DrawLoading(e.Graphics, ErrorMsg, "")
+        ElseIf Cls.TabFooterDetails IsNot Nothing And ProductTypeHX1.SelectedIndex > 0 Then
+            ' The sheet of the last refresh, with the notice to refresh once an input changed.
+            Dim Img As Bitmap = Choose(ProductTypeHX1.SelectedIndex, My.Resources.PlateExchanger, My.Resources.Wheel, My.Resources.Heatpipe, My.Resources.WrapAround)
+            Cls.DrawIt(e.Graphics, Img, ClsCalculs.Defrost, Txt, SelectionChanged, ProductTypeHX1.SelectedIndex = clsInterClass.SelectedType.Wheel, MiniTabs1.PL_UL.Checked And ProductTypeHX1.SelectedIndex = clsInterClass.SelectedType.Plate, False)
+        ElseIf ProductTypeHX1.SelectedIndex > 0 Then
+            Cls.DrawRefresh(e.Graphics, Txt(1), Txt(2))
+        End If
+    End Sub
+
+    ' The verification code that ClsPrice compares against before it applies its list markup.
+    Private Const PriceCode As String = "sk4590d/&(mkselkdfs3576¯­][/?sdfg135"
+
+    ''' <summary>
+    ''' Prices the summer selection with the ClsPrice function of its product, in inches and °F, in
+    ''' the chosen currency (its rate against the home currency) less the price factor. Plates that
+    ''' ClsPrice does not list stay at 999999, not priced.
+    ''' </summary>
+    Private Sub PriceSelection()
+        Dim Price As New PrjClsPrice.ClsPrice
+        Price.ExchangeRate = Choose(My.Settings.CurrencyHX1 + 1, CDbl(My.Settings.ExchUSD.Replace(".", ClsCalculs.DecimalSeparator)), 1, CDbl(My.Settings.ExchEUR.Replace(".", ClsCalculs.DecimalSeparator)))
+        Price.Escompte = Val(dspTxtPriceHX1.Text)
+        ClsCalculs.PriceUnHX1 = Choose(My.Settings.CurrencyHX1 + 1, "$ US", "$ CA", "€ EU")
+        ClsCalculs.PriceHX1 = 999999
+        Select Case ProductTypeHX1.SelectedIndex
+            Case clsInterClass.SelectedType.Plate
+                If MiniTabs1.cboPlateType.SelectedItem = "Milazo" Then
+                    With ClsCalculs.ClsMilazoSUMMER
+                        ClsCalculs.PriceHX1 = Price.subPrixMilazo(.height, .spacing, .sides, .Coating, .Horizontal, MiniTabs1.PLBypassE.Checked, MiniTabs1.PLBypassS.Checked, MiniTabs1.PLSideChk.Checked, MiniTabs1.PLMiddleChk.Checked, MiniTabs1.PLRecirculation.Checked, .Model, .Labseal, modMain.INTERCO, PriceCode)
+                    End With
+                ElseIf ClsCalculs.ClsPlateSUMMER.PlateType >= 8 Then
+                    With ClsCalculs.ClsPlateSUMMER
+                        ClsCalculs.PriceHX1 = Price.subPrixIPE6(.height, .spacing, .sides, .sidee, modMain.INTERCO, PriceCode)
+                    End With
+                End If
+            Case clsInterClass.SelectedType.Wheel
+                With ClsCalculs.ClsWhSUMMER
+                    ClsCalculs.PriceHX1 = Price.subPrixWheel(.IsSensible, Math.Round(ClsConvert.MMtoIN(.D)), IIf(.Desiccant = 1, PrjClsPrice.ClsPrice.DesiccantType.Polymer, PrjClsPrice.ClsPrice.DesiccantType.MolecularSieve3A), modMain.INTERCO, PriceCode)
+                End With
+            Case clsInterClass.SelectedType.Pipe, clsInterClass.SelectedType.U_Shaped
+                With ClsCalculs.ClsPipeSUMMER
+                    ClsCalculs.PriceHX1 = Price.subPrixThermo(ClsConvert.MMtoIN(.length), .TubeFace, .Row, ClsConvert.CtoF(.T1C), ClsConvert.CtoF(.T3C), .fpi, .CoatingSS, .CoatingES, .DP, .Vert, .CoatingStainless, .Ushaped, ClsConvert.MMtoIN(.DistCoil), modMain.INTERCO, PriceCode)
+                End With
+        End Select
+    End Sub
+
+    Private Sub ProductTypeHX1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProductTypeHX1.SelectedIndexChanged
+        If ProductTypeHX1.SelectedIndex > 0 Then
+            MiniTabs1.ProductType = ProductTypeHX1.SelectedIndex
+            MiniTabs1.RefreshIt()
+        End If
+        btnRefreshHX1.Enabled = ProductTypeHX1.SelectedIndex > 0
+        InputChanged(sender)
+    End Sub
+
+    Private Sub MiniTabs1_SeasonChanged(ByVal sender As Object, ByVal s As MiniTabs.MiniTabs.Season) Handles MiniTabs1.SeasonChanged
+        ClsCalculs.VarSeason = IIf(s = MiniTabs.MiniTabs.Season.Summer, 1, 2)
+        ClsCalculs.ChangeSeason(ProductTypeHX1.SelectedIndex, MiniTabs1.cboPlateType.SelectedItem = "Milazo")
+        Tab1Background.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' A changed input or project box marks the project modified, enables Save and asks for a refresh.
+    ''' </summary>
+    Private Sub InputChanged(ByVal sender As Object) Handles MiniTabs1.ProductPropertiesChanged
+        ProjectModified = True
+        ButtonBar1.SaveEnabled = True
+        SelectionChanged = True
+        Tab1Background.Invalidate()
+    End Sub
+
+    Private Sub ProjectBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtProject.TextChanged, txtUnit.TextChanged, txtClient.TextChanged, txtQuote.TextChanged
+        ProjectModified = True
+        ButtonBar1.SaveEnabled = True
+    End Sub
+
+    Private Sub dspTxtCurrencyHX1_CurrencyChanged(ByVal Curr As prjCurrencyBar.CurrencyBar.CurencyType) Handles dspTxtCurrencyHX1.CurrencyChanged
+        My.Settings.CurrencyHX1 = Curr
+        My.Settings.Save()
+        RepriceSelection()
+    End Sub
+
+    Private Sub dspTxtPriceHX1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dspTxtPriceHX1.TextChanged
+        My.Settings.PriceFactorHX1 = dspTxtPriceHX1.Text
+        My.Settings.Save()
+        RepriceSelection()
+    End Sub
+
+    ' A new currency, price factor or exchange rate prices the shown selection again.
+    Friend Sub RepriceSelection()
+        If Not (WithPrice And ButtonBar1.PrintEnabled) Then Exit Sub
+        PriceSelection()
+        ClsCalculs.ChangeSeason(ProductTypeHX1.SelectedIndex, MiniTabs1.cboPlateType.SelectedItem = "Milazo")
+        Tab1Background.Invalidate()
+    End Sub
+
+    Private Sub MainForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        Cls.DrawFormHeader(e.Graphics, Me.Text)
+        Cls.DrawFormFooter(e.Graphics, String.Format("V{0}", My.Application.Info.Version))
+    End Sub
+
+    Private Sub PictureButton_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles btnQuoteHx1.Paint, btnProdInfoHX1.Paint, btnWebSiteHX1.Paint
+        Dim Caption As Integer = IIf(sender Is btnProdInfoHX1, 7, IIf(sender Is btnQuoteHx1, 8, 9))
+        Cls.DrawBtnLabelInactive(e.Graphics, clsL.ReadValue(Langue.ToUpper, Caption), IIf(sender.Enabled, Color.FromArgb(200, 6, 35, 31), Color.FromArgb(90, 6, 35, 31)))
+    End Sub
+
+    ' Quote and product information are asked of the sales address the program holds, naming the
+    ' selection; the website is that address's domain.
+    Private Sub btnQuoteHx1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuoteHx1.Click
+        System.Diagnostics.Process.Start("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Quote request: " & ModelNumber & " (" & txtProject.Text & ")"))
+    End Sub
+
+    Private Sub btnProdInfoHX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnProdInfoHX1.Click
+        System.Diagnostics.Process.Start("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Specification sheet: " & ModelNumber))
+    End Sub
+
+    Private Sub btnWebSiteHX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWebSiteHX1.Click
+        System.Diagnostics.Process.Start("http://www.examplecorp.example")
     End Sub
 
 End Class

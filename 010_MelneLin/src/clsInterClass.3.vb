@@ -49,7 +49,7 @@ Partial Public Class clsInterClass
                     ' One unit selector applies to both the outdoor and the return static
                     ' pressure. Index 0 is Pa as entered, anything else is in. w.g.
                     .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-                    .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+                    .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
 
                     ' Index 0 is RH as entered, 1 is wet bulb in C, and 2 is wet bulb in F
                     ' converted to C first. T1C must already be set.
@@ -145,7 +145,7 @@ Partial Public Class clsInterClass
                     .lengths = IIf(frm.MiniTabs1.HPFinslengthUnit.SelectedIndex = 0, frm.MiniTabs1.HPSymSlength.Text, ClsConvert.INtoMM(frm.MiniTabs1.HPSymSlength.Text))
 
                     .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-                    .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+                    .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
 
                     ' Order against the static pressures does not matter, but P must precede RH1
                     ' and RH3.

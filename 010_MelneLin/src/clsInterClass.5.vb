@@ -32,7 +32,7 @@ Partial Public Class clsInterClass
                     ' The height box is overwritten before the summer and winter objects read it
                     ' at the height assignments below, so both seasons size from this rounded
                     ' figure.
-                    frm.MiniTabs1.PLHeight.Text = lng
+                    frm.MiniTabs1.PLHeight.Text = lngRound
                 Case Else
             End Select
         Else
@@ -45,7 +45,7 @@ Partial Public Class clsInterClass
                     ' 44 in.
                     NumerOfCoreNosingsD = (Math.Round(IntermediateHeightIN / CoreGroupOfFour, MidpointRounding.AwayFromZero) * CoreGroupOfFour)
                     dblFixedValue_D = IIf(frm.MiniTabs1.PLHeightUnit.SelectedIndex = 0, ClsConvert.INtoMM(NumerOfCoreNosingsD), NumerOfCoreNosingsD)
-                    frm.MiniTabs1.PLHeight.Text = NumerOfCoreNosingsD
+                    frm.MiniTabs1.PLHeight.Text = dblFixedValue_D
                 Case Else
             End Select
         End If
@@ -66,10 +66,10 @@ Partial Public Class clsInterClass
             ' Airflow unit 0 is CFM as entered, 1 is L/s and 2 is m³/h. Both are converted to CFM.
             .cfms = Choose(frm.MiniTabs1.genOAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genOAAirFlowS.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genOAAirFlowS.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genOAAirFlowS.Text))
             .cfme = Choose(frm.MiniTabs1.genRAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genRAAirFlowS.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genRAAirFlowS.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genRAAirFlowS.Text))
-            ' A single unit selector governs both static pressures. Index 0 is taken as entered,
+            ' SP1 and SP3 follow their own unit selectors. Index 0 is taken as entered,
             ' and any other index is converted from inches of water to Pa.
             .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-            .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+            .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
             If .Elevation > 0 Or .Elevation < 0 Then
                 ' Standard-atmosphere pressure in Pa from the elevation in metres. For example,
                 ' 1000 m gives 101325 * 0.97744^5.2559, about 89,875 Pa. Zero elevation skips the
@@ -208,7 +208,7 @@ Partial Public Class clsInterClass
             .cfms = Choose(frm.MiniTabs1.genOAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genOAAirFlowW.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genOAAirFlowW.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genOAAirFlowW.Text))
             .cfme = Choose(frm.MiniTabs1.genRAAirflowUnit.SelectedIndex + 1, frm.MiniTabs1.genRAAirFlowW.Text, ClsConvert.LStoCFM(frm.MiniTabs1.genRAAirFlowW.Text), ClsConvert.M3htoCFM(frm.MiniTabs1.genRAAirFlowW.Text))
             .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
-            .SP3 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+            .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
             If .Elevation > 0 Or .Elevation < 0 Then
                 AtmPressure = 101325 * Math.Pow(1 - 0.0000225577 * .Elevation, 5.2559)
             Else
@@ -320,7 +320,7 @@ Partial Public Class clsInterClass
                 Dim strX As String = Choose(frm.MiniTabs1.PLSSide.SelectedIndex + 1, "C,D,R,X,L,W", "C,R,X,L,W", "C,D,R,X,L,W", "R,X,L", "R,X,L", "R,X,W", "C,D,R,X,L,W", "R,X,L")
                 Dim Values() As String = Split(strX, ",")
 
-                ClsMilazoWINTER.Weight = .Weight
+                ClsMilazoWINTER.Weight = ClsMilazoSUMMER.Weight
 
                 ' ErrorPresentW is tested here before it is updated below, so this reflects the
                 ' flag as it stood before this winter calculation.

@@ -97,10 +97,10 @@ Partial Public Class clsInterClass
             .Desiccant = CType(IIf(frm.MiniTabs1.whSensibleOnly.Checked = True, -1, 0), prjClsWheels.ClsWheel.DesiccantType)
             .Corrugation = CType(frm.MiniTabs1.whCorrugation.SelectedIndex, Double)
             .D = CType(IIf(CType(frm.MiniTabs1.whDiameterUnit.SelectedIndex, Integer) = 0, frm.MiniTabs1.whDiameter.Text, ClsConvert.INtoMM(CType(frm.MiniTabs1.whDiameter.Text, Double))), Double)
-            ' SP1 and SP3 both follow the one selector genT1StaticPressUnits. Index 0 is Pa, and
+            ' SP1 follows genT1StaticPressUnits and SP3 genT3StaticPressUnits. Index 0 is Pa, and
             ' any other index is treated as in wg and converted to Pa.
             .SP1 = CType(IIf(CType(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whOAStaticPress.Text, Double))), Double)
-            .SP3 = CType(IIf(CType(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whRAStaticPress.Text, Double))), Double)
+            .SP3 = CType(IIf(CType(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whRAStaticPress.Text, Double))), Double)
             .AsPurge = frm.MiniTabs1.whPurge.Checked
             .IsSensible = frm.MiniTabs1.whSensibleOnly.Checked
             .Passive = frm.MiniTabs1.whPassive.Checked
@@ -163,7 +163,7 @@ Partial Public Class clsInterClass
             .Corrugation = CType(frm.MiniTabs1.whCorrugation.SelectedIndex, Double)
             .D = CType(IIf(CType(frm.MiniTabs1.whDiameterUnit.SelectedIndex, Integer) = 0, frm.MiniTabs1.whDiameter.Text, ClsConvert.INtoMM(CType(frm.MiniTabs1.whDiameter.Text, Double))), Double)
             .SP1 = CType(IIf(CType(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whOAStaticPress.Text, Double))), Double)
-            .SP3 = CType(IIf(CType(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whRAStaticPress.Text, Double))), Double)
+            .SP3 = CType(IIf(CType(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex, Integer) = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(CType(frm.MiniTabs1.whRAStaticPress.Text, Double))), Double)
             .AsPurge = frm.MiniTabs1.whPurge.Checked
             .IsSensible = frm.MiniTabs1.whSensibleOnly.Checked
             .Passive = frm.MiniTabs1.whPassive.Checked

@@ -18,6 +18,8 @@ Public Class clsLanguages
         btnEconomy = 46
         btnPol = 47
         btnDimensions = 48
+        MsgEvaluation = 49
+        MsgPleaseWait = 50
     End Enum
 
     Private Table As New Global.MiniTabs.clsLanguages
@@ -34,7 +36,9 @@ Public Class clsLanguages
         {45, {"Defrost", "Dégivrage"}},
         {46, {"Economy", "Économie"}},
         {47, {"POL", "POL"}},
-        {48, {"Dimensions", "Dimensions"}}}
+        {48, {"Dimensions", "Dimensions"}},
+        {49, {"Evaluation version", "Version d'évaluation"}},
+        {50, {"Calculating, please wait ...", "Calcul en cours, veuillez patienter ..."}}}
 
     Public Function ReadValue(ByVal Langage As String, ByVal Index As Integer) As String
         If Own.ContainsKey(Index) Then Return Own(Index)(IIf(Langage = "FR-CA", 1, 0))
