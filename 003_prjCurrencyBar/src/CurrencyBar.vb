@@ -52,6 +52,7 @@ Public Class CurrencyBar
             Case Else
 
         End Select
+        VarSetCurrency = Curr
         Me.Invalidate()
 
         RaiseEvent CurrencyChanged(Curr)
