@@ -167,6 +167,8 @@ Partial Public Class clsInterClass
         Try
             frm.ModelNumber = Model
             With frm.Cls
+                ' The first refresh names the model before FillLayout has laid out the titles.
+                If .TabTitles Is Nothing Then ReDim .TabTitles(8)
 
                 ' Title slot 6 gets label 18 in the current language followed by the model.
                 .TabTitles(6).Name = (frm.clsL.ReadValue(frm.Langue.ToUpper, 18)) + " " + Model
@@ -175,7 +177,7 @@ Partial Public Class clsInterClass
                 .TabTitles(6).Color = Color.Firebrick
                 .TabTitles(6).FontSize = 16
                 .TabTitles(6).FontStyle = FontStyle.Bold
-                .DrawModel()
+                If .TabTitles(1).FontSize > 0 Then .DrawModel()
 
             End With
         Catch ex As Exception

@@ -51,9 +51,9 @@ Partial Public Class MainForm
                 SaveFileDialog1.FilterIndex = 2
                 SaveFileDialog1.RestoreDirectory = True
                 SaveFileDialog1.InitialDirectory = My.Settings.LastPathUsed
-                ' A stored path of length 3 is a drive root such as "C:\" that already ends with a
-                ' separator, so no backslash is added. An empty project name gives "Project.wpf".
-                SaveFileDialog1.FileName = My.Settings.LastPathUsed & IIf(My.Settings.LastPathUsed.Length = 3, "", "\") & IIf(txtProject.Text = "", "Project", txtProject.Text) & ".wpf"
+                ' Path.Combine adds the separator the folder lacks. An empty project name gives
+                ' "Project.wpf".
+                SaveFileDialog1.FileName = System.IO.Path.Combine(My.Settings.LastPathUsed, IIf(txtProject.Text = "", "Project", txtProject.Text) & ".wpf")
                 If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                     SaveFileDialog1.DefaultExt = ""
                     ClsXML2.SaveFile(SaveFileDialog1.FileName)
@@ -85,6 +85,7 @@ Partial Public Class MainForm
         OptionsHX1.Visible = False
 
         MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer
+        ClsCalculs.VarSeason = 1
         MiniTabs1.SeasonLocked = True
 
         btnRefreshHX1.Enabled = False
@@ -95,7 +96,6 @@ Partial Public Class MainForm
         frmDimensions.Dispose()
 
         ButtonBar1.MeasureEnabled = False
-        ButtonBar1.SaveEnabled = False
         btnQuoteHx1.Enabled = False
         ButtonBar1.PrintEnabled = False
 
@@ -114,6 +114,7 @@ Partial Public Class MainForm
         frm.MiniTabs1.FillDefaultValues()
         ' Leaves the project unmodified whatever the control changes above did.
         ProjectModified = False
+        ButtonBar1.SaveEnabled = False
         Me.Invalidate()
 
     End Sub
@@ -129,7 +130,7 @@ Partial Public Class MainForm
                 SaveFileDialog1.FilterIndex = 2
                 SaveFileDialog1.RestoreDirectory = True
                 SaveFileDialog1.InitialDirectory = My.Settings.LastPathUsed
-                SaveFileDialog1.FileName = My.Settings.LastPathUsed & IIf(My.Settings.LastPathUsed.Length = 3, "", "\") & IIf(txtProject.Text = "", "Project", If(LastFileName = "", txtProject.Text, LastFileName)) & ".wpf"
+                SaveFileDialog1.FileName = If(LastFileName = "", System.IO.Path.Combine(My.Settings.LastPathUsed, IIf(txtProject.Text = "", "Project", txtProject.Text) & ".wpf"), LastFileName)
 
                 If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                     SaveFileDialog1.DefaultExt = ""
@@ -258,7 +259,7 @@ Partial Public Class MainForm
         Dim rds As ReportDataSource = New ReportDataSource("DataSet1", dt.GetEmployees())
         ' The report definition is read from the RPT folder beside the executable, e.g.
         ' RPT\PL.rdlc for a plate unit.
-        viewer.LocalReport.ReportPath = My.Application.Info.DirectoryPath & IIf(Not System.Diagnostics.Debugger.IsAttached, "\RPT", "\RPT") & "\" & ReportName & ".rdlc"
+        viewer.LocalReport.ReportPath = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "RPT", ReportName & ".rdlc")
 
         viewer.LocalReport.DataSources.Add(rds)        ' Add the report data
         ' Names and Results are paired by position. Each parameter is set on its own and any

@@ -49,7 +49,6 @@ Partial Public Class MainForm
 
         ' A selection, in one season at least, enables what works on it.
         Dim Selected As Boolean = Not (ErrorPresentS And ErrorPresentW)
-        If Selected And WithPrice Then RepriceSelection()
         ButtonBar1.MeasureEnabled = Selected
         ButtonBar1.PrintEnabled = Selected
         btnQuoteHx1.Enabled = Selected
@@ -61,6 +60,7 @@ Partial Public Class MainForm
         dspTxtPriceHX1.Visible = Selected And WithPrice
         dspTxtCurrencyHX1.Visible = Selected And WithPrice
         OptionsHX1.Visible = Selected And WithPrice
+        RepriceSelection()
 
         Tab1Background.Invalidate()
     End Sub

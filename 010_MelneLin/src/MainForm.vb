@@ -99,13 +99,13 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub MainForm_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
+    Private Sub MainForm_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter, Panel1.DragEnter
         If (e.Data.GetDataPresent(System.Windows.Forms.DataFormats.FileDrop)) Then
             e.Effect = System.Windows.Forms.DragDropEffects.All
         End If
     End Sub
 
-    Private Sub MainForm_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub MainForm_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop, Panel1.DragDrop
 
         Dim files() As String = CType(e.Data.GetData("FileDrop", True), String())
 
@@ -263,11 +263,10 @@ Partial Public Class MainForm
             End If
 
 
-            ' The controls take these three options from user settings again once the licence
-            ' block has set the matching modMain values.
-            Me.MiniTabs1.NoLimits = My.Settings.NoLimits
-            Me.MiniTabs1.PlateHeightNoLimit = My.Settings.PlateHeightNoLimit
-            Me.MiniTabs1.ShowIPE6IP = My.Settings.ShowIPE6IP
+            ' The controls take these three options from the licence block's modMain values.
+            Me.MiniTabs1.NoLimits = modMain.NoLimits
+            Me.MiniTabs1.PlateHeightNoLimit = modMain.PlateHeightNoLimit
+            Me.MiniTabs1.ShowIPE6IP = modMain.ShowIPE6IP
 
             Dim AppVers As Version
             AppVers = My.Application.Info.Version
@@ -380,8 +379,8 @@ Partial Public Class MainForm
 
 
         Dim sSeason(1) As String
-        sSeason(0) = clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.btnWinter)
-        sSeason(1) = clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.btnSummer)
+        sSeason(0) = clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.btnSummer)
+        sSeason(1) = clsL.ReadValue(Langue.ToUpper, clsLanguages.TextId.btnWinter)
 
         Me.MiniTabs1.Seasons = sSeason
 
@@ -419,9 +418,9 @@ Partial Public Class MainForm
                 Me.SaveFileDialog1.RestoreDirectory = True
 
                 Me.SaveFileDialog1.InitialDirectory = My.Settings.LastPathUsed
-                ' A three-character path is a drive root such as "C:\", which already ends in a
-                ' backslash. For example, "C:\" with an empty project name gives "C:\Project.wpf".
-                Me.SaveFileDialog1.FileName = My.Settings.LastPathUsed & IIf(My.Settings.LastPathUsed.Length = 3, "", "\") & IIf(Me.txtProject.Text = "", "Project", Me.txtProject.Text) & ".wpf"
+                ' Path.Combine adds the separator the folder lacks, as for a drive root. For example,
+                ' "C:\" with an empty project name gives "C:\Project.wpf".
+                Me.SaveFileDialog1.FileName = System.IO.Path.Combine(My.Settings.LastPathUsed, IIf(Me.txtProject.Text = "", "Project", Me.txtProject.Text) & ".wpf")
 
                 If Me.SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
 
@@ -486,11 +485,13 @@ Partial Public Class MainForm
 
         Me.MiniTabs1.Language = Language.ToUpper
         Me.MiniTabsPlain1.Language = Language.ToUpper
+        Me.MiniTabsPlain2.Language = Language.ToUpper
 
         LoadFormResources()
 
         Me.MiniTabs1.ChangeLanguage(Me.MiniTabs1.Language)
         Me.MiniTabsPlain1.ChangeLanguage(Me.MiniTabsPlain1.Language)
+        Me.MiniTabsPlain2.ChangeLanguage(Me.MiniTabsPlain2.Language)
 
         Me.Invalidate()
 
