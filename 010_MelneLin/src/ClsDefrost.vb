@@ -11,7 +11,6 @@ Public Class ClsDefrost
     ''' the wheel speed, runs the calculation and reports any error on the form.
     ''' </summary>
     Function CalculWheelsDefrost() As prjClsWheels.ClsWheel
-        Dim eatrOacf As Object
         With ClsWhWINTER_D
             .FlagStd = frm.MiniTabs1.genStandardFlow.Checked
             ' Choose is 1-based, hence the +1. Unlike a Select, Choose evaluates every choice, so
@@ -24,14 +23,14 @@ Public Class ClsDefrost
             .Desiccant = frm.MiniTabs1.whCorrugation.SelectedIndex 'Corrugation Table Equal Desiccant Type
             .Corrugation = frm.MiniTabs1.whCorrugation.SelectedIndex '1 = 5.5   2 = 6.2   3 = 8.7
             .D = IIf(frm.MiniTabs1.whDiameterUnit.SelectedIndex = 0, frm.MiniTabs1.whDiameter.Text, ClsConvert.INtoMM(frm.MiniTabs1.whDiameter.Text)) 'In in
-            ' One unit selector serves both supply and exhaust static pressure. Index 0 takes the
-            ' text as Pa.
+            ' Each static pressure follows its own unit selector. Index 0 takes the text as Pa.
             .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
             .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
             .AsPurge = frm.MiniTabs1.whPurge.Checked
             .IsSensible = frm.MiniTabs1.whSensibleOnly.Checked
             .Parallel = frm.MiniTabs1.whParallelFlow.Checked
-            .EATR_OACF = eatrOacf
+            .FieldInsta = frm.MiniTabs1.whFieldInsta.Checked
+            .EATR_OACF = frm.MiniTabs1.genEATR_OACF.Checked
             .Passive = frm.MiniTabs1.whPassive.Checked 'Passive
             .CheckBoxRPM = frm.MiniTabs1.whCheckBoxRPM.Checked
             ' A typed speed skips the effectiveness-based speed calculation.
@@ -138,8 +137,8 @@ Public Class ClsDefrost
             .spacing = IIf(frm.MiniTabs1.PLSpacingUnit.SelectedIndex = 0, frm.MiniTabs1.PLSpacing.Text, ClsConvert.INtoMM(frm.MiniTabs1.PLSpacing.Text))
             .height = IIf(frm.MiniTabs1.PLHeightUnit.SelectedIndex = 0, frm.MiniTabs1.PLHeight.Text, ClsConvert.INtoMM(frm.MiniTabs1.PLHeight.Text))
         End With
-        ' PlateType 3 is routed to ClsMilazoWINTER_D instead of the plate calculation.
-        If ClsPlateWINTER_D.PlateType <> 3 Then 'Not Milazo
+        ' PlateTypes 3 and 7 are routed to ClsMilazoWINTER_D instead of the plate calculation.
+        If ClsPlateWINTER_D.PlateType <> 3 And ClsPlateWINTER_D.PlateType <> 7 Then 'Not Milazo
             With ClsPlateWINTER_D
                 .Calculs()
                 Dim Model As String = .Model
@@ -156,8 +155,30 @@ Public Class ClsDefrost
             Return ClsPlateWINTER_D
         Else
             With ClsMilazoWINTER_D
+                ' The winter air of the plate object on the Milazo plate of the winter selection.
+                .FlagStd = ClsPlateWINTER_D.FlagStd
+                .Elevation = ClsPlateWINTER_D.Elevation
+                .cfms = ClsPlateWINTER_D.cfms
+                .cfme = ClsPlateWINTER_D.cfme
+                .T1C = ClsPlateWINTER_D.T1C
+                .T3C = ClsPlateWINTER_D.T3C
+                .RH1 = ClsPlateWINTER_D.RH1
+                .RH3 = ClsPlateWINTER_D.RH3
                 .SP1 = IIf(frm.MiniTabs1.genT1StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whOAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whOAStaticPress.Text))
                 .SP3 = IIf(frm.MiniTabs1.genT3StaticPressUnits.SelectedIndex = 0, frm.MiniTabs1.whRAStaticPress.Text, ClsConvert.InWGtoPa(frm.MiniTabs1.whRAStaticPress.Text))
+                With frm.ClsCalculs.ClsMilazoWINTER
+                    ClsMilazoWINTER_D.spacing = .spacing
+                    ClsMilazoWINTER_D.Product = .Product
+                    ClsMilazoWINTER_D.sides = .sides
+                    ClsMilazoWINTER_D.sidee = .sidee
+                    ClsMilazoWINTER_D.height = .height
+                    ClsMilazoWINTER_D.Horizontal = .Horizontal
+                    ClsMilazoWINTER_D.Coating = .Coating
+                    ClsMilazoWINTER_D.BWidth = .BWidth
+                    ClsMilazoWINTER_D.BPos = .BPos
+                    ClsMilazoWINTER_D.Labseal = .Labseal
+                End With
+                .Calculs()
 
                 Dim Model As String = .Model
                 If .Err = True Then

@@ -193,7 +193,7 @@ Partial Public Class MainForm
                     str(27) = Math.Round(TempMilazo.OACF, 2)
                     ' Computed from cfms as stored, without ConvertAirflow, and rounded to whole
                     ' units. Example: 1000 with EATR 5 gives 1000 × 0.95 = 950.
-                    str(39) = Math.Round(TempMilazo.cfms * (1 - (TempMilazo.EATR / 100)), 0)
+                    str(39) = Math.Round(ClsCalculs.ConvertAirflow(TempMilazo.cfms * (1 - (TempMilazo.EATR / 100)), MiniTabs1.genOAAirflowUnit.SelectedIndex), 0)
                     ' With the EATR/OACF option off, the report receives 999 in place of the EATR
                     ' figure.
                     If Not MiniTabs1.genEATR_OACF.Checked Then
@@ -396,26 +396,16 @@ Partial Public Class MainForm
                     str(25) = Math.Round(IIf(ReportUseImperial, ClsConvert.EnthalpyIMP(ClsConvert.CtoF(TempPlate.T4C), TempPlate.W4), TempPlate.E4), 1) & vbCrLf & Math.Round(ClsCalculs.ConvertAirflow(TempPlate.cfme, MiniTabs1.genOAAirflowUnit.SelectedIndex), 0) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(TempPlate.T4C), TempPlate.T4C), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(ClsCalculs.Wetbulb(TempPlate.T4C, TempPlate.W4, TempPlate.FlagStd, TempPlate.Elevation)), ClsCalculs.Wetbulb(TempPlate.T4C, TempPlate.W4, TempPlate.FlagStd, TempPlate.Elevation)), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsCalculs.Grain(TempPlate.W4), ClsConvert.GrLbToGKg(ClsCalculs.Grain(TempPlate.W4))), 1) & vbCrLf & Math.Round(TempPlate.RH4, 0) & vbCrLf & IIf(ReportUseImperial, Math.Round(ClsConvert.PatoInWG(TempPlate.APDe), 2), Math.Round(TempPlate.APDe, 0))
                     str(26) = Math.Round(TempPlate.EATR, 1)
                     str(27) = Math.Round(TempPlate.OACF, 2)
-                    str(39) = Math.Round(TempPlate.cfms * (1 - (TempPlate.EATR / 100)), 0)
+                    str(39) = Math.Round(ClsCalculs.ConvertAirflow(TempPlate.cfms * (1 - (TempPlate.EATR / 100)), MiniTabs1.genOAAirflowUnit.SelectedIndex), 0)
                     If Not MiniTabs1.genEATR_OACF.Checked Then
                         str(26) = 999
                     End If
                     str(28) = MiniTabs1.cboPlateType.Text
-                    ' The combo contents depend on NoLimits and ShowIPE6IP, so each of the four
-                    ' lists must mirror the items shown for that flag pair. If the combo order
-                    ' changes, these lists must change with it.
-                    If NoLimits And ShowIPE6IP Then
-                        str(29) = Choose(MiniTabs1.cboPlateType.SelectedIndex + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", "Counterflow Enthalpy core ICCO1", "Milazo Product Serie S", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Commercial Enthalpy core IPE6-IP", "Melremex Product Serie SAM", "Commercial Enthalpy core IPE6-PM")
-                    ElseIf NoLimits And Not ShowIPE6IP Then
-                        str(29) = Choose(MiniTabs1.cboPlateType.SelectedIndex + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", "Counterflow Enthalpy core ICCO1", "Milazo Product Serie S", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Melremex Product Serie SAM", "Commercial Enthalpy core IPE6-PM")
-                    ElseIf Not NoLimits And ShowIPE6IP Then
-                        str(29) = Choose(MiniTabs1.cboPlateType.SelectedIndex + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", "Counterflow Enthalpy core ICCO1", "Milazo Product Serie S", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Commercial Enthalpy core IPE6-IP", "Commercial Enthalpy core IPE6-PM")
-                    Else
-                        str(29) = Choose(MiniTabs1.cboPlateType.SelectedIndex + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", "Counterflow Enthalpy core ICCO1", "Milazo Product Serie S", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Commercial Enthalpy core IPE6-PM")
-                    End If
+                    ' The description names the chosen plate, whichever entries the combo holds.
+                    str(29) = Choose(Array.IndexOf(New String() {"ICS1", "ICE2", "ICCO1", "Milazo", "PHE500 & PHE500UL", "IPE5", "IPE6-IP", "SAM", "IPE6-PM"}, MiniTabs1.cboPlateType.Text) + 1, "Residential Sensible core ICS1", "Residential Enthalpy core ICE2", "Counterflow Enthalpy core ICCO1", "Milazo Product Serie S", "Commercial Sensible core PHE500 & PHE500UL", "Commercial Enthalpy core IPE5", "Commercial Enthalpy core IPE6-IP", "Melremex Product Serie SAM", "Commercial Enthalpy core IPE6-PM")
                     str(30) = IIf(MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer, "Summer", "Winter")
                     str(31) = txtProject.Text & vbCrLf & txtUnit.Text & vbCrLf & txtClient.Text & vbCrLf & txtQuote.Text
-                    str(32) = IIf(ReportUseImperial, MiniTabs1.PLSpacing.SelectedItem, ClsConvert.INtoMM(CDbl(MiniTabs1.PLSpacing.SelectedItem))) 'plate spacing
+                    str(32) = IIf(ReportUseImperial, IIf(MiniTabs1.PLSpacingUnit.SelectedIndex = 1, MiniTabs1.PLSpacing.SelectedItem, ClsConvert.MMtoIN(CDbl(MiniTabs1.PLSpacing.SelectedItem))), IIf(MiniTabs1.PLSpacingUnit.SelectedIndex = 1, ClsConvert.INtoMM(CDbl(MiniTabs1.PLSpacing.SelectedItem)), MiniTabs1.PLSpacing.SelectedItem)) 'plate spacing
                     str(33) = String.Format("{0}", My.Application.Info.Version.ToString)
                     str(34) = RetrieveVersion("prjClsPlate.dll")
                     str(35) = MiniTabs1.genOAAirflowUnit.Text
@@ -541,7 +531,7 @@ Partial Public Class MainForm
                 End If
                 str(26) = Math.Round(TempWheel.EATR, 1)
                 str(27) = Math.Round(TempWheel.OACF, 2)
-                str(42) = Math.Round(TempWheel.cfms * (1 - (TempWheel.EATR / 100)), 0)
+                str(42) = Math.Round(ClsCalculs.ConvertAirflow(TempWheel.cfms * (1 - (TempWheel.EATR / 100)), MiniTabs1.genOAAirflowUnit.SelectedIndex), 0)
                 If Not MiniTabs1.genEATR_OACF.Checked Then
                     str(26) = 999
                 End If
@@ -659,7 +649,7 @@ Partial Public Class MainForm
                 str(26) = Math.Round(IIf(ReportUseImperial, ClsConvert.EnthalpyIMP(ClsConvert.CtoF(TempPipe.T4C), TempPipe.W4), TempPipe.E4), 1) & vbCrLf & Math.Round(ClsCalculs.ConvertAirflow(TempPipe.cfme, MiniTabs1.genOAAirflowUnit.SelectedIndex), 0) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(TempPipe.T4C), TempPipe.T4C), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(ClsCalculs.Wetbulb(TempPipe.T4C, TempPipe.W4, TempPipe.FlagStd, TempPipe.Elevation)), ClsCalculs.Wetbulb(TempPipe.T4C, TempPipe.W4, TempPipe.FlagStd, TempPipe.Elevation)), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsCalculs.Grain(TempPipe.W4), ClsConvert.GrLbToGKg(ClsCalculs.Grain(TempPipe.W4))), 1) & vbCrLf & Math.Round(TempPipe.RH4, 0) & vbCrLf & IIf(ReportUseImperial, Math.Round(ClsConvert.PatoInWG(TempPipe.APDe), 2), Math.Round(TempPipe.APDe, 0))
                 str(27) = Math.Round(TempPipe.EATR, 1)
                 str(28) = Math.Round(TempPipe.OACF, 2)
-                str(40) = Math.Round(TempPipe.cfms * (1 - (TempPipe.EATR / 100)), 0)
+                str(40) = Math.Round(ClsCalculs.ConvertAirflow(TempPipe.cfms * (1 - (TempPipe.EATR / 100)), MiniTabs1.genOAAirflowUnit.SelectedIndex), 0)
                 If Not MiniTabs1.genEATR_OACF.Checked Then
                     str(27) = 999
                 End If
@@ -697,7 +687,7 @@ Partial Public Class MainForm
                 str(39) = IIf(ReportUseImperial, Math.Round(ClsConvert.PatoInWG(TempPipe.SP1 - TempPipe.APDs - TempPipe.SP3), 2), Math.Round(TempPipe.SP1 - TempPipe.APDs - TempPipe.SP3, 1))
                 ' Appends the suffix once when TubeFace exceeds 32. The InStr check stops repeated
                 ' report runs from adding it again.
-                ModelNo = ModelNo & IIf(TempPipe.TubeFace > 32, IIf(InStr(ModelNo, " (Multiple units)") = 0, " (Multiple units)", ""), "")
+                ClsCalculs.ModelNo = ClsCalculs.ModelNo & IIf(TempPipe.TubeFace > 32, IIf(InStr(ClsCalculs.ModelNo, " (Multiple units)") = 0, " (Multiple units)", ""), "")
             Case 4
                 Dim TempPipe As ClsHeatPipe = IIf(MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer, ClsCalculs.ClsPipeSUMMER, IIf(ClsCalculs.Defrost And HeaderSelectedTab = 4, ClsCalculs.ClsPipeWINTER_Defrost, ClsCalculs.ClsPipeWINTER))
                 ReDim str(36)

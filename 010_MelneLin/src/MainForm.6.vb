@@ -205,4 +205,24 @@ Partial Public Class MainForm
         System.Diagnostics.Process.Start("http://www.examplecorp.example")
     End Sub
 
+    ''' <summary>
+    ''' Saves the project to the file it came from, or to a name asked for as the other save prompts do.
+    ''' </summary>
+    Private Sub ButtonBar1_SaveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonBar1.SaveClick
+        If LastFileName = "" Then
+            SaveFileDialog1.Filter = "Winnergy 2009 project files (*.wpf)|*.wpf|All files (*.*)|*.*"
+            SaveFileDialog1.FilterIndex = 1
+            SaveFileDialog1.InitialDirectory = My.Settings.LastPathUsed
+            SaveFileDialog1.FileName = System.IO.Path.Combine(My.Settings.LastPathUsed, IIf(txtProject.Text = "", "Project", txtProject.Text) & ".wpf")
+            If SaveFileDialog1.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+            LastFileName = SaveFileDialog1.FileName
+            My.Settings.LastPathUsed = System.IO.Path.GetDirectoryName(LastFileName)
+            My.Settings.Save()
+        End If
+        Dim ClsX As New ClsXML
+        ClsX.SaveFile(LastFileName)
+        ProjectModified = False
+        ButtonBar1.SaveEnabled = False
+    End Sub
+
 End Class
