@@ -484,7 +484,8 @@ L1:
         'Ajuste le prix d'opéron
         Dim Opéron As Double = 1.04
 
-        ' Every price that reaches this line is multiplied by 1.04.
+        ' Every price that reaches this line is multiplied by 1.04, except 999999, which stays as is.
+        If price = 999999 Then Return price
         Return price * Opéron
 
 L0:
@@ -1057,7 +1058,7 @@ L0:
             End If
 
         End If
-        price = price * R12 ' OVERBURDEN
+        If PriceAll <> 999999 Then price = price * R12 ' OVERBURDEN
 
         ' DistCoil over 60 is rejected after all the factors, so the result is exactly 999999.
         If DistCoil > 60 Then price = 999999
@@ -1235,8 +1236,8 @@ L0:
         Dim Opéron As Double = 1.04
         Dim Overburden As Double = 1.025
 
-        ' 1.04 * 1.025 = 1.066 is applied to every result.
-        price = price * Opéron * Overburden
+        ' 1.04 * 1.025 = 1.066 is applied to every result except 999999, which stays as is.
+        If price <> 999999 Then price = price * Opéron * Overburden
 
         Return price
 

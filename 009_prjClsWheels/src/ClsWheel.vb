@@ -1076,7 +1076,7 @@ Public Class ClsWheel
                 ro1 = Patm / 0.287 / (T1C + 273.16) / 1000                                      'AIR DENSITY IN KG/M3 IN SUPPLY SIDE
                 mSdry = cfms * 0.02831684659 / 60 * ro1                     'MASS FLOW IN DRY SUPPLY SIDE
                 ro3 = Patm / 0.287 / (T3C + 273.16) / 1000                                      'AIR DENSITY IN KG/M3 IN EXHAUST SIDE
-                Mdry = cfms * 0.02831684659 / 60 * ro3                                 'MASS FLOW IN DRY Exhaust SIDE
+                Mdry = cfme * 0.02831684659 / 60 * ro3                                 'MASS FLOW IN DRY Exhaust SIDE
 
                 ' Minor over major, so at most 1.
                 MinorMaj_3 = IIf(mSdry < Mdry, mSdry, Mdry) / IIf(mSdry > Mdry, mSdry, Mdry) ' MINOR OVER MAJOR
