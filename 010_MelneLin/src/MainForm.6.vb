@@ -67,11 +67,20 @@ Partial Public Class MainForm
 
     Private Sub TabHeader_TabChanged(ByVal TabNo As Integer) Handles TabHeader.TabChanged
         HeaderSelectedTab = TabNo
+        Dim Milazo As Boolean = MiniTabs1.cboPlateType.SelectedItem = "Milazo"
+        ' The selection and defrost sheets share one layout, laid out again for the tab shown.
         Select Case TabNo
-            Case 1 : Tab1.BringToFront()
-            Case 4 : Tab4.BringToFront()
-            Case 5 : Tab5.BringToFront()
-            Case 7 : Tab7.BringToFront()
+            Case 1
+                Tab1.BringToFront()
+                If ButtonBar1.PrintEnabled Then ClsCalculs.ChangeSeason(ProductTypeHX1.SelectedIndex, Milazo)
+            Case 4
+                Tab4.BringToFront()
+                If ButtonBar1.PrintEnabled And ClsCalculs.Winter_D_MetricVars IsNot Nothing Then ClsCalculs.ChangeSeason_D(ProductTypeHX1.SelectedIndex, Milazo)
+            Case 5
+                Tab5.BringToFront()
+                RefreshEconomy()
+            Case 7
+                Tab7.BringToFront()
         End Select
     End Sub
 
@@ -223,6 +232,116 @@ Partial Public Class MainForm
         ClsX.SaveFile(LastFileName)
         ProjectModified = False
         ButtonBar1.SaveEnabled = False
+    End Sub
+
+    Private Sub btnRefreshFrost_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnRefreshFrost.MouseUp
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        ClsCalculs.CalculDefrost()
+        Tab4Background.Invalidate()
+    End Sub
+
+    Private Sub Tab4Background_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Tab4Background.Paint
+        If ClsCalculs.Winter_D_MetricVars Is Nothing Or Cls.TabFooterDetails Is Nothing Or Not ButtonBar1.PrintEnabled Then Exit Sub
+        Dim Img As Bitmap = Choose(ProductTypeHX1.SelectedIndex, My.Resources.PlateExchanger, My.Resources.Wheel, My.Resources.Heatpipe, My.Resources.WrapAround)
+        Dim Txt() As String = {clsL.ReadValue(Langue.ToUpper, 10), clsL.ReadValue(Langue.ToUpper, 22), clsL.ReadValue(Langue.ToUpper, 23)}
+        Cls.DrawIt(e.Graphics, Img, False, Txt, False, False, False, False)
+    End Sub
+
+    Friend ClsDrawEco As New ClsDrawEcono
+
+    ''' <summary>
+    ''' Gives the economy calculation the Economy tab's inputs and the summer and winter airflows,
+    ''' return air and effectiveness of the selection, runs it and redraws the savings.
+    ''' </summary>
+    Friend Sub RefreshEconomy()
+        If Not ButtonBar1.PrintEnabled Then Exit Sub
+        Dim S, W As Object
+        Select Case ProductTypeHX1.SelectedIndex
+            Case clsInterClass.SelectedType.Plate
+                If MiniTabs1.cboPlateType.SelectedItem = "Milazo" Then
+                    S = ClsCalculs.ClsMilazoSUMMER
+                    W = ClsCalculs.ClsMilazoWINTER
+                Else
+                    S = ClsCalculs.ClsPlateSUMMER
+                    W = ClsCalculs.ClsPlateWINTER
+                End If
+            Case clsInterClass.SelectedType.Wheel
+                S = ClsCalculs.ClsWhSUMMER
+                W = ClsCalculs.ClsWhWINTER
+            Case Else
+                S = ClsCalculs.ClsPipeSUMMER
+                W = ClsCalculs.ClsPipeWINTER
+        End Select
+        With clsEcono
+            .Location = MiniTabsPlain1.cboLocation.Text
+            .Schedule = MiniTabsPlain1.cboOperatingHour.Text
+            .ECCoolingValue = Val(MiniTabsPlain1.ECCoolingValue.Text)
+            .ECCoolingUnit = MiniTabsPlain1.ECCoolingUnit.SelectedIndex
+            .ECHeatingValue = Val(MiniTabsPlain1.ECHeatingValue.Text)
+            .ECHeatingUnit = MiniTabsPlain1.ECHeatingUnit.SelectedIndex
+            .EECoolingValue = Val(MiniTabsPlain1.EECoolingValue.Text)
+            .EECoolingUnit = MiniTabsPlain1.EECoolingUnit.SelectedIndex
+            .EEHeatingValue = Val(MiniTabsPlain1.EEHeatingValue.Text)
+            .EEHeatingUnit = MiniTabsPlain1.EEHeatingUnit.SelectedIndex
+            .cfmSS = S.cfms
+            .cfmES = S.cfme
+            .cfmSW = W.cfms
+            .cfmEW = W.cfme
+            .DBES = S.T3C
+            .DBEW = W.T3C
+            .HumES = S.RH3
+            .HumEW = W.RH3
+            .SEffecS = S.SEffec
+            .LEffecS = S.LEffec
+            .SEffecW = W.SEffec
+            .LEffecW = W.LEffec
+            .Calculs()
+        End With
+        Tab5Background.Invalidate()
+    End Sub
+
+    Private Sub btnRefreshEcono_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnRefreshEcono.MouseUp
+        RefreshEconomy()
+    End Sub
+
+    Private Sub MiniTabsPlain1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MiniTabsPlain1.Click
+        RefreshEconomy()
+    End Sub
+
+    Private Sub Tab5Background_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Tab5Background.Paint
+        If ButtonBar1.PrintEnabled And Cls.TabTitles IsNot Nothing Then ClsDrawEco.DrawEcono(e, ProductTypeHX1.Text, Cls, clsEcono)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the dimensions of the selection with the figures of its report, in the units it shows.
+    ''' </summary>
+    Private Sub btnDimensions_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnDimensions.MouseUp
+        If e.Button <> MouseButtons.Left Or Not btnDimensions.Enabled Then Exit Sub
+        Dim Product As Integer = ProductTypeHX1.SelectedIndex
+        Dim Results() As String = FillReportParams(Product)
+        ' The report parameters that hold each product's dimensions, by position, with their names.
+        Dim Slots() As Integer = Choose(Product, New Integer() {2, 3, 7, 8, 13}, New Integer() {4, 5, 6}, New Integer() {4, 5, 6, 7, 8}, New Integer() {4, 5, 6, 7, 8})
+        Dim Names() As String = Choose(Product, New String() {"Height", "Diagonal", "Supply side", "Exhaust side", "Section"}, New String() {"Shaft", "Box width", "Box depth"}, New String() {"Box width", "Hole distance", "Supply finned length", "Exhaust finned length", "Depth"}, New String() {"Box width", "Overall length", "Finned length", "Finned height", "Depth"})
+        Dim Units As String = IIf(Results(1) = True.ToString, "in", "mm")
+        Dim Details As frmDimensions.DimDetails
+        Details.Type = ProductTypeHX1.Text & " " & Results(0)
+        ReDim Details.Dimensions(Slots.Length - 1)
+        ReDim Details.Units(Slots.Length - 1)
+        For i As Integer = 0 To Slots.Length - 1
+            Details.Dimensions(i) = String.Format("{0,-22}{1,10} {2}", Names(i) & ":", Results(Slots(i)), Units)
+            Details.Units(i) = Units
+        Next
+        If Product = clsInterClass.SelectedType.Plate Then
+            ReDim Preserve Details.Dimensions(Slots.Length)
+            Details.Dimensions(Slots.Length) = String.Format("{0,-22}{1,10}", "Sections:", Results(14))
+        End If
+        frmDimensions.Dimensions = Details
+        frmDimensions.ShowDialog(Me)
+    End Sub
+
+    Private Sub OptionsHX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptionsHX1.Click
+        frmOptions.ShowDialog(Me)
+        RepriceSelection()
     End Sub
 
 End Class

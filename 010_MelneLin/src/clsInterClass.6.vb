@@ -33,6 +33,32 @@ Partial Public Class clsInterClass
         FillPlateVars(W, WinterMetricVars, WinterImperialVars)
     End Sub
 
+    ''' <summary>
+    ''' Runs the defrost calculation of the selection with the Defrost tab's inputs (the wheel speed
+    ''' or the exhaust set-point) and lays out its sheet from the Winter_D arrays. Heat pipes have no
+    ''' defrost calculation.
+    ''' </summary>
+    Public Sub CalculDefrost()
+        Dim Milazo As Boolean = frm.MiniTabs1.cboPlateType.SelectedItem = "Milazo"
+        Select Case frm.ProductTypeHX1.SelectedIndex
+            Case SelectedType.Wheel
+                With New ClsDefrost
+                    ClsWhWINTER_Defrost = .ClsWhWINTER_D
+                    .CalculWheelsDefrost()
+                End With
+                fillMetricImperialArraysWH()
+            Case SelectedType.Plate
+                Dim D As Object = New ClsDefrost().CalculPlateDefrost()
+                If Milazo Then ClsMilazoWINTER_Defrost = D Else ClsPlateWINTER_Defrost = D
+                ReDim Winter_D_MetricVars(40)
+                ReDim Winter_D_ImperialVars(40)
+                FillPlateVars(D, Winter_D_MetricVars, Winter_D_ImperialVars)
+            Case Else
+                Exit Sub
+        End Select
+        ChangeSeason_D(frm.ProductTypeHX1.SelectedIndex, Milazo)
+    End Sub
+
     Private Sub FillPlateVars(ByVal P As Object, ByVal MetricVars() As Object, ByVal ImperialVars() As Object)
         ' Entering and leaving air of the supply stream start at 0 and 6, those of the exhaust
         ' stream at 14 and 20; each block holds airflow, DBT, WBT, RH, W and enthalpy.

@@ -56,11 +56,11 @@ Public Class frmOptions
                 Dim client As New Net.WebClient
                 ' The point is swapped for the local separator so the text converts under the
                 ' current culture.
-                Dim result As String = Replace(client.DownloadString("http://www.webservicex.net/CurrencyConvertor.asmx/ConversionRate?FromCurrency=CAD&ToCurrency=USD").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
+                Dim result As String = Replace(client.DownloadString(My.Settings.ExchangeRateService & "/ConversionRate?FromCurrency=CAD&ToCurrency=USD").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
                 exchUSD = result
 
                 Dim client2 As New Net.WebClient
-                Dim result2 As String = Replace(client2.DownloadString("http://www.webservicex.net/CurrencyConvertor.asmx/ConversionRate?FromCurrency=CAD&ToCurrency=EUR").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
+                Dim result2 As String = Replace(client2.DownloadString(My.Settings.ExchangeRateService & "/ConversionRate?FromCurrency=CAD&ToCurrency=EUR").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
                 ExchEUR = result2
 
                 ' Comparing the text with 0 converts it to Double; a zero rate is shown as 1.
@@ -78,7 +78,7 @@ Public Class frmOptions
         If My.Computer.Network.IsAvailable Then
             Try
                 Dim client As New Net.WebClient
-                Dim result As String = Replace(client.DownloadString("http://www.webservicex.net/CurrencyConvertor.asmx/ConversionRate?FromCurrency=CAD&ToCurrency=CAD").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
+                Dim result As String = Replace(client.DownloadString(My.Settings.ExchangeRateService & "/ConversionRate?FromCurrency=CAD&ToCurrency=CAD").Substring(84), ".", DecimalSeparator).Replace("</double>", "")
                 If result = "" Then
                     'Updatelink returned false
                     InternetAvailable = False

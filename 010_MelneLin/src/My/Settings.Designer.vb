@@ -284,6 +284,18 @@ Namespace My
             End Set
         End Property
         
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.webservicex.net/CurrencyConvertor.asmx")>  _
+        Public Property ExchangeRateService() As String
+            Get
+                Return CType(Me("ExchangeRateService"),String)
+            End Get
+            Set
+                Me("ExchangeRateService") = value
+            End Set
+        End Property
+        
     End Class
 End Namespace
 
