@@ -745,6 +745,11 @@ Public Class ClsMilazo_heatex
             ' becomes about 0.997 × scfms.
             cfms_heatex = scfms / pAirIn * 1.2
             cfme_heatex = scfme / pAirOut * 1.2
+        Else
+            ' Non-standard flows are already actual flows at the site pressure.
+            P = 101325 * ((1 - (2.255770 * (10 ^ -5)) * Elevation) ^ 5.2559)
+            cfms_heatex = cfms
+            cfme_heatex = cfme
         End If
 
         Dim TK3 As Double = T3C + 273.15
