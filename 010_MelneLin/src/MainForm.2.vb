@@ -280,7 +280,7 @@ Partial Public Class MainForm
         stream.Close()
 
         ' Opens the finished file with whatever program the shell associates with .pdf.
-        Process.Start(path)
+        System.Diagnostics.Process.Start(path)
     End Sub
 
     ''' <summary>
