@@ -25,8 +25,9 @@ Partial Public Class MiniTabsPlain
     ''' </summary>
     Public Imp As Boolean = False
     ''' <summary>
-    ''' Set False by the host once it has started, as on MiniTabs. Nothing here waits on it: the
-    ''' lists are filled in New and RefreshDefrostUnits converts whenever it is called.
+    ''' Set False by the host once it has started, as on MiniTabs; until then a changed economy
+    ''' input raises no Click. The lists are filled in New and RefreshDefrostUnits converts whenever
+    ''' it is called.
     ''' </summary>
     Public initForm As Boolean = True
     Private VarLanguage As String = "En-US"
@@ -151,6 +152,14 @@ Partial Public Class MiniTabsPlain
     End Sub
     Private Sub Chk_T4_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_T4.CheckedChanged
         If Chk_T4.Checked Then Chk_RPM.Checked = False
+    End Sub
+
+    ''' <summary>
+    ''' The host refreshes the economy on Click, so a changed economy input raises it too once the
+    ''' host has started.
+    ''' </summary>
+    Private Sub EconomyInput_Changed(sender As Object, e As EventArgs) Handles cboLocation.SelectedIndexChanged, cboOperatingHour.SelectedIndexChanged, ECCoolingValue.TextChanged, ECCoolingUnit.SelectedIndexChanged, ECHeatingValue.TextChanged, ECHeatingUnit.SelectedIndexChanged, EECoolingValue.TextChanged, EECoolingUnit.SelectedIndexChanged, EEHeatingValue.TextChanged, EEHeatingUnit.SelectedIndexChanged
+        If Not initForm Then OnClick(e)
     End Sub
 
     Private Sub MiniTabsPlain_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
