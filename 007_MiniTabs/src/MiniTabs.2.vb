@@ -308,6 +308,24 @@ Partial Public Class MiniTabs
     ''' </summary>
     Dim Units() As String = {"CFM", "l/s", "m3/h", "°C", "°F", "m", "ft", "mm", "in", "%", "°C WB", "°F WB", "Pa", "in WG"}
     Private Cls As New ClsConvert
+    ' The conversions that FillDefaultValues and SomethingChanged call by their bare names are
+    ' those of Cls (the Double overloads of FtoC and CtoF, which round to 2 decimals).
+    Private INtoMM As Func(Of Double, Double) = AddressOf Cls.INtoMM
+    Private MMtoIN As Func(Of Double, Double) = AddressOf Cls.MMtoIN
+    Private FtoC As Func(Of Double, Double) = AddressOf Cls.FtoC
+    Private CtoF As Func(Of Double, Double) = AddressOf Cls.CtoF
+    Private WBtoRH As Func(Of Double, Double, Double, Double) = AddressOf Cls.WBtoRH
+    Private RHtoWB As Func(Of Double, Double, Double, Double) = AddressOf Cls.RHtoWB
+    Private lsToCFM As Func(Of Double, Double) = AddressOf Cls.lsToCFM
+    Private m3htoCFM As Func(Of Double, Double) = AddressOf Cls.m3htoCFM
+    Private CFMtoLS As Func(Of Double, Double) = AddressOf Cls.CFMtoLS
+    Private m3htoLS As Func(Of Double, Double) = AddressOf Cls.m3htoLS
+    Private CFMtoM3h As Func(Of Double, Double) = AddressOf Cls.CFMtoM3h
+    Private lsToM3h As Func(Of Double, Double) = AddressOf Cls.lsToM3h
+    Private FTtoM As Func(Of Double, Double) = AddressOf Cls.FTtoM
+    Private MtoFT As Func(Of Double, Double) = AddressOf Cls.MtoFT
+    Private InWGtoPa As Func(Of Double, Double) = AddressOf Cls.InWGtoPa
+    Private PatoInWG As Func(Of Double, Double) = AddressOf Cls.PatoInWG
     Private UnitChanged As Boolean = False
     Public MultiplesUnit() As Integer = {0, 0, 0, 0, 0, 0, 1, 0, 0, 0, 0, 0, 1, 0, 0, 0, 0, 0, 1, 0, 0, 0, 0}
     ''' <summary>

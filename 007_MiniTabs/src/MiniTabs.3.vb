@@ -56,18 +56,20 @@ Partial Public Class MiniTabs
             End If
         End If
 
+        ' The rules below are in inches, so a diameter listed in mm is compared in inches.
+        Dim DiameterIN As Object = IIf(whDiameterUnit.SelectedIndex = 0, MMtoIN(whDiameter.SelectedItem), whDiameter.SelectedItem)
         If sender.name = "whDiameter" Then
             ' Field installation cannot be changed for diameters 48, 54 and 132. Diameters up to
             ' 54 are forced off, and 132 or more are forced on by the next block, so 132 ends up
             ' disabled and checked.
-            whFieldInsta.Enabled = (whDiameter.SelectedItem <> 48 And whDiameter.SelectedItem <> 54 And whDiameter.SelectedItem <> 132)
+            whFieldInsta.Enabled = (DiameterIN <> 48 And DiameterIN <> 54 And DiameterIN <> 132)
 
-            If whDiameter.SelectedItem <= 54 Then
+            If DiameterIN <= 54 Then
                 whFieldInsta.Checked = False
             End If
         End If
 
-        If sender.name = "whDiameter" And whDiameter.SelectedItem >= 132 Then
+        If sender.name = "whDiameter" And DiameterIN >= 132 Then
             whFieldInsta.Checked = True
         End If
 
@@ -542,7 +544,7 @@ Partial Public Class MiniTabs
 
                 Try
 
-                    If PLHeight.Text = IIf(PLSSideUnit.SelectedIndex = 0, INtoMM(7), 9) Then
+                    If PLHeight.Text = IIf(PLSSideUnit.SelectedIndex = 0, INtoMM(9), 9) Then
 
                         PLSSide.Items.Clear()
                         PLSSide.Items.Add(IIf(PLSSideUnit.SelectedIndex = 0, INtoMM(12), 12))

@@ -228,6 +228,10 @@ Partial Public Class MiniTabs
                                 PLSSide.Items.Add(IIf(PLSSideUnit.SelectedIndex = 0, Math.Round(INtoMM(MilazoWWidth(i)), 0), MilazoWWidth(i)))
                                 PLESide.Items.Add(IIf(PLESideUnit.SelectedIndex = 0, Math.Round(INtoMM(MilazoWWidth(i)), 0), MilazoWWidth(i)))
                             Next
+
+                            For i = 0 To MilazoWSpace.Count - 1
+                                PLSpacing.Items.Add(IIf(PLSpacingUnit.SelectedIndex = 0, INtoMM(MilazoWSpace(i)), MilazoWSpace(i)))
+                            Next
                             PLESide.Enabled = False
                             PLESideUnit.Enabled = False
                         Case "SAM"
@@ -394,15 +398,16 @@ Partial Public Class MiniTabs
                                 HPFinslength.Text = IIf(HPFinslengthUnit.SelectedIndex = 0,
                                                       INtoMM(CDbl(TmpFinLength)), MMtoIN(CDbl(TmpFinLength)))
                             End If
+                            ' The symmetric lengths are in the fin length unit, so they are
+                            ' converted with it, once per unit change. Setting the start length
+                            ' recomputes the end length, so the end length is converted first.
+                            Dim SymElength As Double = IIf(HPFinslengthUnit.SelectedIndex = 0, INtoMM(CDbl(HPSymElength.Text)), MMtoIN(CDbl(HPSymElength.Text)))
+                            HPSymSlength.Text = IIf(HPFinslengthUnit.SelectedIndex = 0, INtoMM(CDbl(HPSymSlength.Text)), MMtoIN(CDbl(HPSymSlength.Text)))
+                            HPSymElength.Text = SymElength
                             MultiplesUnit(10) = HPFinslengthUnit.SelectedIndex
                         End If
                     Else
                         MultiplesUnit(10) = HPFinslengthUnit.SelectedIndex
-                    End If
-
-                    If Not LoadFromFile Then
-                        HPSymElength.Text = IIf(HPFinslengthUnit.SelectedIndex = 0, INtoMM(CDbl(HPSymElength.Text)), MMtoIN(CDbl(HPSymElength.Text)))
-                        HPSymSlength.Text = IIf(HPFinslengthUnit.SelectedIndex = 0, INtoMM(CDbl(HPSymSlength.Text)), MMtoIN(CDbl(HPSymSlength.Text)))
                     End If
 
                 Case ProdType.WrapAround
