@@ -228,11 +228,10 @@ Partial Public Class MiniTabs
         PlateTab1.Visible = False
         WheelTab1.Visible = False
     End Sub
-    Private Sub MiniTabs_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim MyPt As New Point
-        Dim MyPt2 As New Point
-        ClearData()
-
+    ''' <summary>
+    ''' Lists the plate types; IPE6-IP and SAM only when ShowIPE6IP and NoLimits allow them.
+    ''' </summary>
+    Public Sub FillPlateTypes()
         cboPlateType.Items.Clear()
         cboPlateType.Items.Add("ICS1")
         cboPlateType.Items.Add("ICE2")
@@ -241,7 +240,7 @@ Partial Public Class MiniTabs
         cboPlateType.Items.Add("PHE500 & PHE500UL")
         cboPlateType.Items.Add("IPE5")
         ' The optional entries shift every later index, so "IPE6-PM" sits at index 6, 7 or 8.
-        ' ShowIPE6IP and NoLimits must be set before Load fires to have any effect.
+        ' The host calls this again once it has set ShowIPE6IP and NoLimits.
         If ShowIPE6IP = True Then
             cboPlateType.Items.Add("IPE6-IP")
         End If
@@ -249,6 +248,14 @@ Partial Public Class MiniTabs
             cboPlateType.Items.Add("SAM")
         End If
         cboPlateType.Items.Add("IPE6-PM")
+    End Sub
+
+    Private Sub MiniTabs_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Dim MyPt As New Point
+        Dim MyPt2 As New Point
+        ClearData()
+
+        FillPlateTypes()
 
         LoadFormResources()
 

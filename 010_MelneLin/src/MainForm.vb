@@ -267,6 +267,7 @@ Partial Public Class MainForm
             Me.MiniTabs1.NoLimits = modMain.NoLimits
             Me.MiniTabs1.PlateHeightNoLimit = modMain.PlateHeightNoLimit
             Me.MiniTabs1.ShowIPE6IP = modMain.ShowIPE6IP
+            Me.MiniTabs1.FillPlateTypes()
 
             Dim AppVers As Version
             AppVers = My.Application.Info.Version
