@@ -16,7 +16,7 @@ Partial Public Class MainForm
     ''' The file version of a library beside the program, as Major.Minor with two minor digits.
     ''' </summary>
     Public Function RetrieveVersion(ByVal DllName As String) As String
-        Dim Info As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.IO.Path.Combine(My.Application.Info.DirectoryPath, DllName))
+        Dim Info As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, DllName))
         Return String.Format("{0}.{1:00}", Info.FileMajorPart, Info.FileMinorPart)
     End Function
 

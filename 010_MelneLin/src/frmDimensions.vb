@@ -84,7 +84,9 @@ Public Class frmDimensions
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
-        ' Dispose, not Close: this instance cannot be shown again, so callers need a new one.
+        ' Closed, so that the modal loop enables its owner again (under Mono a dialog that is only
+        ' disposed leaves its owner disabled), then disposed: callers need a new instance.
+        Me.Close()
         Me.Dispose()
     End Sub
 End Class

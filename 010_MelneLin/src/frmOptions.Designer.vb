@@ -109,7 +109,6 @@ Partial Class frmOptions
         Me.Button1.TabIndex = 7
         Me.Button1.Text = "Update"
         Me.Button1.UseVisualStyleBackColor = True
-        Me.Button1.Visible = False
         '
         'Timer1
         '

@@ -32,6 +32,8 @@ Public Class frmOptions
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Button1.Enabled = True
+        ' Closed first: under Mono a dialog that is only disposed leaves its owner disabled.
+        Me.Close()
         Me.Dispose()
     End Sub
 
