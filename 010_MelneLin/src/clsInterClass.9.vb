@@ -209,15 +209,15 @@ Partial Public Class clsInterClass
                 .TabFooterDetails(11).Y = 458
                 .TabFooterDetails(11).Highlight = False
 
-                ' Slots 12 and 13 hold fixed text and do not depend on the selection.
-                .TabFooterDetails(12).Value = "5"
+                ' Slots 12 and 13 show the price factor and currency chosen on the form.
+                .TabFooterDetails(12).Value = My.Settings.PriceFactorHX1
                 .TabFooterDetails(12).Color = BckFooterText
                 .TabFooterDetails(12).Units = " %"
                 .TabFooterDetails(12).X = 812
                 .TabFooterDetails(12).Y = 443
                 .TabFooterDetails(12).Highlight = False
 
-                .TabFooterDetails(13).Value = "CA"
+                .TabFooterDetails(13).Value = Choose(My.Settings.CurrencyHX1 + 1, "US", "CA", "EU")
                 .TabFooterDetails(13).Color = BckFooterText
                 .TabFooterDetails(13).Units = ""
                 .TabFooterDetails(13).X = 812
