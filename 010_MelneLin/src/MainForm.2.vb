@@ -166,6 +166,7 @@ Partial Public Class MainForm
         End If
         ' A freshly opened file starts unmodified even though loading changed the controls.
         ProjectModified = False
+        ButtonBar1.SaveEnabled = False
     End Sub
 
     Private Sub ButtonBar1_PrintClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonBar1.PrintClick

@@ -191,8 +191,8 @@ Partial Public Class MainForm
                     str(25) = Math.Round(IIf(ReportUseImperial, ClsConvert.EnthalpyIMP(ClsConvert.CtoF(TempMilazo.T4C), TempMilazo.W4), TempMilazo.E4), 1) & vbCrLf & Math.Round(ClsCalculs.ConvertAirflow(TempMilazo.cfme, MiniTabs1.genOAAirflowUnit.SelectedIndex), 0) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(TempMilazo.T4C), TempMilazo.T4C), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsConvert.CtoF(ClsCalculs.Wetbulb(TempMilazo.T4C, TempMilazo.W4, TempMilazo.FlagStd, TempMilazo.Elevation)), ClsCalculs.Wetbulb(TempMilazo.T4C, TempMilazo.W4, TempMilazo.FlagStd, TempMilazo.Elevation)), 1) & vbCrLf & Math.Round(IIf(ReportUseImperial, ClsCalculs.Grain(TempMilazo.W4), ClsConvert.GrLbToGKg(ClsCalculs.Grain(TempMilazo.W4))), 1) & vbCrLf & Math.Round(TempMilazo.RH4, 0) & vbCrLf & IIf(ReportUseImperial, Math.Round(ClsConvert.PatoInWG(TempMilazo.APDe), 2), Math.Round(TempMilazo.APDe, 0))
                     str(26) = Math.Round(TempMilazo.EATR, 1)
                     str(27) = Math.Round(TempMilazo.OACF, 2)
-                    ' Computed from cfms as stored, without ConvertAirflow, and rounded to whole
-                    ' units. Example: 1000 with EATR 5 gives 1000 × 0.95 = 950.
+                    ' Converted to the report's airflow unit and rounded to whole units. Example:
+                    ' 1000 with EATR 5 gives 1000 × 0.95 = 950.
                     str(39) = Math.Round(ClsCalculs.ConvertAirflow(TempMilazo.cfms * (1 - (TempMilazo.EATR / 100)), MiniTabs1.genOAAirflowUnit.SelectedIndex), 0)
                     ' With the EATR/OACF option off, the report receives 999 in place of the EATR
                     ' figure.
@@ -658,7 +658,7 @@ Partial Public Class MainForm
                 str(31) = IIf(MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer, "Summer", "Winter")
                 str(32) = txtProject.Text & vbCrLf & txtUnit.Text & vbCrLf & txtClient.Text & vbCrLf & txtQuote.Text
                 str(33) = String.Format("{0}", My.Application.Info.Version.ToString)
-                str(34) = RetrieveVersion("prjClsHeatpipe.dll")
+                str(34) = RetrieveVersion("prjClsHeatPipe.dll")
                 str(35) = MiniTabs1.genOAAirflowUnit.Text
                 str(36) = Math.Round(IIf(Not ReportUseImperial, TempPipe.Cond * 60, ClsConvert.LitretoUSGAL(TempPipe.Cond * 60)), 2) 'Condensate
                 str(37) = MiniTabs1.HPParallel.Checked
@@ -761,7 +761,7 @@ Partial Public Class MainForm
                 str(29) = IIf(MiniTabs1.SeasonSelected = MiniTabs.MiniTabs.Season.Summer, "Summer", "Winter")
                 str(30) = txtProject.Text & vbCrLf & txtUnit.Text & vbCrLf & txtClient.Text & vbCrLf & txtQuote.Text
                 str(31) = String.Format("{0}", My.Application.Info.Version.ToString)
-                str(32) = RetrieveVersion("prjClsHeatpipe.dll")
+                str(32) = RetrieveVersion("prjClsHeatPipe.dll")
                 ' The unit text comes from the selected item. If USOAAirflowUnit has no selection,
                 ' ToString is called on Nothing.
                 str(33) = MiniTabs1.USOAAirflowUnit.SelectedItem.ToString

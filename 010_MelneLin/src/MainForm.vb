@@ -93,6 +93,9 @@ Partial Public Class MainForm
 
         Me.ButtonBar1.MeasureEnabled = True
         Me.ButtonBar1.PrintEnabled = True
+        ' As after Open, the project just read counts as unchanged.
+        Me.ProjectModified = False
+        Me.ButtonBar1.SaveEnabled = False
 
         My.Settings.Save()
 
@@ -134,6 +137,7 @@ Partial Public Class MainForm
             ' Cleared after loading so the loaded project does not count as an unsaved change. The
             ' refresh call below then recomputes the selection.
             Me.ProjectModified = False
+            Me.ButtonBar1.SaveEnabled = False
 
             btnRefreshHX1_MouseUp(sender, New MouseEventArgs(Windows.Forms.MouseButtons.Left, 1, 1, 1, 1))
 
