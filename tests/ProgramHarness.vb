@@ -97,6 +97,10 @@ Friend Module Program
     ''' </summary>
     Function MainForm(Optional Bits As Integer = 0) As MelneLin.MainForm
         If Started IsNot Nothing Then Started.Dispose()
+        ' The unit system and language that the last form stored as it closed: each form starts in
+        ' metric and English unless a test chooses otherwise after this.
+        MelneLin.My.Settings.Units = MelneLin.clsInterClass.UnitType.Metric
+        MelneLin.My.Settings.UserLangPref = "En-US"
         ' A stored key that fails the licence check: no activation dialog and no feature.
         MelneLin.My.Settings.Key = "TEST"
         MelneLin.My.Settings.LastPathUsed = Scratch

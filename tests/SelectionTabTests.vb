@@ -51,8 +51,6 @@ Public Class SelectionTabTests
     <Fact>
     Public Sub WinterMeasureAndFrenchRedrawTheSameSelection()
         OnUi(Sub()
-                 MelneLin.My.Settings.Units = MelneLin.clsInterClass.UnitType.Metric
-                 MelneLin.My.Settings.UserLangPref = "En-US"
                  Dim F As MelneLin.MainForm = MainForm()
                  SelectProduct(F, 2)
                  Assert.Equal(Math.Round(F.ClsCalculs.ClsWhSUMMER.T1C, 1).ToString(), F.Cls.DetailsT1(2).Value)
