@@ -14,6 +14,8 @@ Public Class MelneLinTests
         Assert.Contains("WAITING", Output)
         Assert.Contains("ENDED", Output)
         Assert.Equal("", Stored(StoredSettings(Home), "Key"))
+        ' A setting left at its default is stored as it is, so the next start still converts the rate.
+        Assert.Equal("1", Stored(StoredSettings(Home), "ExchEUR"))
     End Sub
 
     <Fact>

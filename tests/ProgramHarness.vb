@@ -26,6 +26,8 @@ Friend Module Program
     End Sub
 
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
+    Private UiFailure As Exception
+    Private Stuck As Boolean
 
     ''' <summary>
     ''' Runs Body on the form's thread and rethrows what it throws. That thread takes each body from
@@ -33,10 +35,13 @@ Friend Module Program
     ''' loop as it does in the program.
     ''' </summary>
     Sub OnUi(Body As Action)
+        If Stuck Then Throw New TimeoutException("An earlier test left the form's thread waiting.")
         If Ui Is Nothing Then
             Dim T As New Thread(Sub()
                                     Ui = New Control()
                                     Ui.CreateControl()
+                                    ' What an event handler throws fails the test instead of opening Mono's error dialog.
+                                    AddHandler Application.ThreadException, Sub(sender, e) UiFailure = e.Exception
                                     Dim Answer As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                                     AddHandler Answer.Tick, AddressOf AnswerDialogs
                                     Do
@@ -51,14 +56,17 @@ Friend Module Program
         Dim Failure As Exception = Nothing
         Dim Done As New ManualResetEvent(False)
         Work.Add(Sub()
+                     UiFailure = Nothing
                      Try
                          Body()
                      Catch ex As Exception
                          Failure = ex
                      End Try
+                     If Failure Is Nothing Then Failure = UiFailure
                      Done.Set()
                  End Sub)
-        Done.WaitOne()
+        Stuck = Not Done.WaitOne(TimeSpan.FromMinutes(3))
+        If Stuck Then Throw New TimeoutException("The test did not end within 3 minutes.")
         If Failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Failure).Throw()
     End Sub
 
@@ -155,7 +163,8 @@ Friend Module Program
     Function RunProgram(Home As String, Script As String, ParamArray Args() As String) As String
         Dim Exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "010_MelneLin", "src", "bin", "Debug", "net48", "MelneLin.exe"))
         Dim Press As String = "press() { W=$(xdotool search --sync --onlyvisible --name ""^$1$"" | sort -n | tail -1); sleep 1; xdotool mousemove --window $W 3 3 click 1; }; "
-        Dim Info As New ProcessStartInfo("xvfb-run", "-a -s ""-screen 0 1280x1024x24"" bash -c """ & (Press & Script).Replace("""", "\""") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = IO.Path.GetDirectoryName(Exe)}
+        ' Ended after 4 minutes, with all it started, if a window it waits for never shows.
+        Dim Info As New ProcessStartInfo("timeout", "-k 10 240 xvfb-run -a -s ""-screen 0 1280x1024x24"" bash -c """ & (Press & Script).Replace("""", "\""") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = IO.Path.GetDirectoryName(Exe)}
         Info.EnvironmentVariables("HOME") = Home
         Info.EnvironmentVariables("MONO_IOMAP") = "all"
         Info.EnvironmentVariables("EXE") = Exe & If(Args.Length > 0, " '" & String.Join("' '", Args) & "'", "")
