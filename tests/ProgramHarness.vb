@@ -17,12 +17,14 @@ Friend Module Program
     ''' <summary>Title and text of each message box shown, in order.</summary>
     Friend ReadOnly MessagesShown As New List(Of String)
     ''' <summary>A scratch folder of the tests.</summary>
-    Friend ReadOnly Scratch As String = IO.Path.Combine(IO.Path.GetTempPath(), "melnelin-tests-" & Process.GetCurrentProcess().Id)
+    Friend ReadOnly Scratch As String = IO.Path.Combine(IO.Path.GetTempPath(), "melnelin-tests-" & Guid.NewGuid().ToString("N"))
 
     Sub New()
         ' A home of the tests' own: the file dialogs browse it, and the program stores its settings there.
         Environment.SetEnvironmentVariable("HOME", Scratch)
         IO.Directory.CreateDirectory(Scratch)
+        ' Each run starts from the settings of a first start, whatever an earlier run stored.
+        MelneLin.My.Settings.Reset()
     End Sub
 
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
