@@ -26,57 +26,63 @@ Public Class ControlBarsTests
 
     <Fact>
     Public Sub CurrencyClickSelectsFlag()
-        Dim bar As New prjCurrencyBar.CurrencyBar
-        Dim got As New List(Of prjCurrencyBar.CurrencyBar.CurencyType)
-        AddHandler bar.CurrencyChanged, Sub(c) got.Add(c)
-        ClickAt(bar, 60, 12)
-        ClickAt(bar, 30, 12)
-        Assert.Equal({prjCurrencyBar.CurrencyBar.CurencyType.EU, prjCurrencyBar.CurrencyBar.CurencyType.CA}, got.ToArray())
-        Assert.Equal(prjCurrencyBar.CurrencyBar.CurencyType.CA, bar.SetCurrency)
-        ' The coloured flag (white placeholder) is drawn in the CA slot, the greyed ones beside it.
-        Dim bmp = Paint(bar)
-        Assert.Equal(Color.White.ToArgb, bmp.GetPixel(36, 12).ToArgb)
-        Assert.Equal(Color.FromArgb(192, 192, 192).ToArgb, bmp.GetPixel(12, 12).ToArgb)
-        Assert.Equal(Color.FromArgb(192, 192, 192).ToArgb, bmp.GetPixel(60, 12).ToArgb)
+        OnUi(Sub()
+                 Dim bar As New prjCurrencyBar.CurrencyBar
+                 Dim got As New List(Of prjCurrencyBar.CurrencyBar.CurencyType)
+                 AddHandler bar.CurrencyChanged, Sub(c) got.Add(c)
+                 ClickAt(bar, 60, 12)
+                 ClickAt(bar, 30, 12)
+                 Assert.Equal({prjCurrencyBar.CurrencyBar.CurencyType.EU, prjCurrencyBar.CurrencyBar.CurencyType.CA}, got.ToArray())
+                 Assert.Equal(prjCurrencyBar.CurrencyBar.CurencyType.CA, bar.SetCurrency)
+                 ' The coloured flag (white placeholder) is drawn in the CA slot, the greyed ones beside it.
+                 Dim bmp = Paint(bar)
+                 Assert.Equal(Color.White.ToArgb, bmp.GetPixel(36, 12).ToArgb)
+                 Assert.Equal(Color.FromArgb(192, 192, 192).ToArgb, bmp.GetPixel(12, 12).ToArgb)
+                 Assert.Equal(Color.FromArgb(192, 192, 192).ToArgb, bmp.GetPixel(60, 12).ToArgb)
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub TabClickRaisesColumnNumber()
-        Dim hdr As New TabHeader.TabHeader
-        hdr.MainTabHeaderTxt = {"1", "2", "3", "4", "5", "6", "7"}
-        hdr.TabsEnabled(2) = False
-        Dim got As New List(Of Integer)
-        AddHandler hdr.TabChanged, Sub(n) got.Add(n)
-        ClickAt(hdr, 10, 20)
-        ClickAt(hdr, 300, 20)
-        ClickAt(hdr, 400, 20)
-        ClickAt(hdr, 860, 20)
-        Assert.Equal({1, 4, 7}, got.ToArray())
-        Paint(hdr)
+        OnUi(Sub()
+                 Dim hdr As New TabHeader.TabHeader
+                 hdr.MainTabHeaderTxt = {"1", "2", "3", "4", "5", "6", "7"}
+                 hdr.TabsEnabled(2) = False
+                 Dim got As New List(Of Integer)
+                 AddHandler hdr.TabChanged, Sub(n) got.Add(n)
+                 ClickAt(hdr, 10, 20)
+                 ClickAt(hdr, 300, 20)
+                 ClickAt(hdr, 400, 20)
+                 ClickAt(hdr, 860, 20)
+                 Assert.Equal({1, 4, 7}, got.ToArray())
+                 Paint(hdr)
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub ButtonBarClicksRaiseEvents()
-        Dim bar As New ButtonBar.ButtonBar
-        Dim got As New List(Of String)
-        AddHandler bar.NewClick, Sub(s, e) got.Add("New")
-        AddHandler bar.OpenClick, Sub(s, e) got.Add("Open")
-        AddHandler bar.SaveClick, Sub(s, e) got.Add("Save")
-        AddHandler bar.PrintClick, Sub(s, e) got.Add("Print")
-        AddHandler bar.MeasureClick, Sub(s, e) got.Add("Measure")
-        AddHandler bar.HelpClick, Sub(s, e) got.Add("Help")
-        AddHandler bar.CloseClick, Sub(s, e) got.Add("Close")
-        AddHandler bar.LanguageChanged, Sub(l) got.Add(l)
-        For Each n In {"btn1", "btn2", "btn3", "btn4", "btn5", "btn6", "btn7", "btnFrench", "btnEnglish"}
-            ClickAt(bar.Controls(n), 10, 10)
-        Next
-        Assert.Equal({"New", "Open", "Save", "Print", "Measure", "Help", "Close", "Fr-CA", "En-US"}, got.ToArray())
-        got.Clear()
-        bar.SaveEnabled = False : bar.PrintEnabled = False : bar.MeasureEnabled = False : bar.HelpEnabled = False
-        For Each n In {"btn3", "btn4", "btn5", "btn6", "btn7"}
-            ClickAt(bar.Controls(n), 10, 10)
-        Next
-        Assert.Equal({"Close"}, got.ToArray())
-        Paint(bar)
+        OnUi(Sub()
+                 Dim bar As New ButtonBar.ButtonBar
+                 Dim got As New List(Of String)
+                 AddHandler bar.NewClick, Sub(s, e) got.Add("New")
+                 AddHandler bar.OpenClick, Sub(s, e) got.Add("Open")
+                 AddHandler bar.SaveClick, Sub(s, e) got.Add("Save")
+                 AddHandler bar.PrintClick, Sub(s, e) got.Add("Print")
+                 AddHandler bar.MeasureClick, Sub(s, e) got.Add("Measure")
+                 AddHandler bar.HelpClick, Sub(s, e) got.Add("Help")
+                 AddHandler bar.CloseClick, Sub(s, e) got.Add("Close")
+                 AddHandler bar.LanguageChanged, Sub(l) got.Add(l)
+                 For Each n In {"btn1", "btn2", "btn3", "btn4", "btn5", "btn6", "btn7", "btnFrench", "btnEnglish"}
+                     ClickAt(bar.Controls(n), 10, 10)
+                 Next
+                 Assert.Equal({"New", "Open", "Save", "Print", "Measure", "Help", "Close", "Fr-CA", "En-US"}, got.ToArray())
+                 got.Clear()
+                 bar.SaveEnabled = False : bar.PrintEnabled = False : bar.MeasureEnabled = False : bar.HelpEnabled = False
+                 For Each n In {"btn3", "btn4", "btn5", "btn6", "btn7"}
+                     ClickAt(bar.Controls(n), 10, 10)
+                 Next
+                 Assert.Equal({"Close"}, got.ToArray())
+                 Paint(bar)
+             End Sub)
     End Sub
 End Class

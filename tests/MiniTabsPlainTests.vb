@@ -7,22 +7,24 @@ Public Class MiniTabsPlainTests
     ''' </summary>
     <Fact>
     Public Sub DefrostInputsReadAsClsDefrostReadsThem()
-        Dim p As New MiniTabsEcono.MiniTabsPlain
-        p.SelectedTabType = MiniTabsEcono.MiniTabsPlain.TabType.Custom
-        p.GreenTabLocked = True
-        Dim w As New prjClsWheels.ClsWheel
-        p.Chk_RPM.Checked = True
-        p.Def_RPM.Text = CStr(2.5)
-        Assert.False(p.Chk_T4.Checked)
-        If (p.Chk_RPM.Checked = True) Then w.RPM = p.Def_RPM.Text
-        Assert.Equal(2.5, w.RPM)
+        OnUi(Sub()
+                 Dim p As New MiniTabsEcono.MiniTabsPlain
+                 p.SelectedTabType = MiniTabsEcono.MiniTabsPlain.TabType.Custom
+                 p.GreenTabLocked = True
+                 Dim w As New prjClsWheels.ClsWheel
+                 p.Chk_RPM.Checked = True
+                 p.Def_RPM.Text = CStr(2.5)
+                 Assert.False(p.Chk_T4.Checked)
+                 If (p.Chk_RPM.Checked = True) Then w.RPM = p.Def_RPM.Text
+                 Assert.Equal(2.5, w.RPM)
 
-        p.Chk_T4.Checked = True
-        Assert.False(p.Chk_RPM.Checked)
-        p.Def_T4.Text = CStr(41)
-        p.cboDefT4Units.SelectedIndex = 1
-        Dim T4C As Double = Choose(1 + p.cboDefT4Units.SelectedIndex, p.Def_T4.Text, (CDbl(p.Def_T4.Text) - 32) * 5 / 9)
-        Assert.Equal(5, T4C, 6)
+                 p.Chk_T4.Checked = True
+                 Assert.False(p.Chk_RPM.Checked)
+                 p.Def_T4.Text = CStr(41)
+                 p.cboDefT4Units.SelectedIndex = 1
+                 Dim T4C As Double = Choose(1 + p.cboDefT4Units.SelectedIndex, p.Def_T4.Text, (CDbl(p.Def_T4.Text) - 32) * 5 / 9)
+                 Assert.Equal(5, T4C, 6)
+             End Sub)
     End Sub
 
     ''' <summary>
@@ -31,18 +33,20 @@ Public Class MiniTabsPlainTests
     ''' </summary>
     <Fact>
     Public Sub RefreshDefrostUnitsConvertsTheSetPoint()
-        Dim p As New MiniTabsEcono.MiniTabsPlain
-        Assert.Equal(0, p.cboDefT4Units.SelectedIndex)
-        Assert.Equal(2.0, CDbl(p.Def_T4.Text))
-        p.Imp = True
-        p.RefreshDefrostUnits()
-        p.RefreshDefrostUnits()
-        Assert.Equal(1, p.cboDefT4Units.SelectedIndex)
-        Assert.Equal(35.6, CDbl(p.Def_T4.Text))
-        p.Imp = False
-        p.RefreshDefrostUnits()
-        Assert.Equal(0, p.cboDefT4Units.SelectedIndex)
-        Assert.Equal(2.0, CDbl(p.Def_T4.Text))
+        OnUi(Sub()
+                 Dim p As New MiniTabsEcono.MiniTabsPlain
+                 Assert.Equal(0, p.cboDefT4Units.SelectedIndex)
+                 Assert.Equal(2.0, CDbl(p.Def_T4.Text))
+                 p.Imp = True
+                 p.RefreshDefrostUnits()
+                 p.RefreshDefrostUnits()
+                 Assert.Equal(1, p.cboDefT4Units.SelectedIndex)
+                 Assert.Equal(35.6, CDbl(p.Def_T4.Text))
+                 p.Imp = False
+                 p.RefreshDefrostUnits()
+                 Assert.Equal(0, p.cboDefT4Units.SelectedIndex)
+                 Assert.Equal(2.0, CDbl(p.Def_T4.Text))
+             End Sub)
     End Sub
 
     ''' <summary>
@@ -51,28 +55,30 @@ Public Class MiniTabsPlainTests
     ''' </summary>
     <Fact>
     Public Sub EconomyInputsFeedTheEconomyCalculation()
-        Dim p As New MiniTabsEcono.MiniTabsPlain
-        Assert.Equal(ClsEcono.ClsEconomics.LocationNames, p.cboLocation.Items.Cast(Of String)())
-        Assert.Equal(ClsEcono.ClsEconomics.ScheduleNames, p.cboOperatingHour.Items.Cast(Of String)())
-        p.cboLocation.SelectedItem = "Winnipeg MB"
-        p.ECHeatingValue.Text = CStr(0.7)
+        OnUi(Sub()
+                 Dim p As New MiniTabsEcono.MiniTabsPlain
+                 Assert.Equal(ClsEcono.ClsEconomics.LocationNames, p.cboLocation.Items.Cast(Of String)())
+                 Assert.Equal(ClsEcono.ClsEconomics.ScheduleNames, p.cboOperatingHour.Items.Cast(Of String)())
+                 p.cboLocation.SelectedItem = "Winnipeg MB"
+                 p.ECHeatingValue.Text = CStr(0.7)
 
-        Dim e As New ClsEcono.ClsEconomics
-        e.Location = p.cboLocation.Text
-        e.Schedule = p.cboOperatingHour.Text
-        e.ECCoolingValue = p.ECCoolingValue.Text : e.ECCoolingUnit = p.ECCoolingUnit.SelectedIndex
-        e.ECHeatingValue = p.ECHeatingValue.Text : e.ECHeatingUnit = p.ECHeatingUnit.SelectedIndex
-        e.EECoolingValue = p.EECoolingValue.Text : e.EECoolingUnit = p.EECoolingUnit.SelectedIndex
-        e.EEHeatingValue = p.EEHeatingValue.Text : e.EEHeatingUnit = p.EEHeatingUnit.SelectedIndex
-        Assert.Equal({0.1, 0.7, 3, 80}, {e.ECCoolingValue, e.ECHeatingValue, e.EECoolingValue, e.EEHeatingValue})
-        Assert.Equal(ClsEcono.ClsEconomics.CostUnitNames(e.ECHeatingUnit), p.ECHeatingUnit.Text)
-        Assert.Equal(ClsEcono.ClsEconomics.CoolingEfficiencyUnitNames(e.EECoolingUnit), p.EECoolingUnit.Text)
-        Assert.Equal({60.0, 90.0}, {CDbl(p.EEBlowerValue.Text), CDbl(p.EEMotorValue.Text)})
+                 Dim e As New ClsEcono.ClsEconomics
+                 e.Location = p.cboLocation.Text
+                 e.Schedule = p.cboOperatingHour.Text
+                 e.ECCoolingValue = p.ECCoolingValue.Text : e.ECCoolingUnit = p.ECCoolingUnit.SelectedIndex
+                 e.ECHeatingValue = p.ECHeatingValue.Text : e.ECHeatingUnit = p.ECHeatingUnit.SelectedIndex
+                 e.EECoolingValue = p.EECoolingValue.Text : e.EECoolingUnit = p.EECoolingUnit.SelectedIndex
+                 e.EEHeatingValue = p.EEHeatingValue.Text : e.EEHeatingUnit = p.EEHeatingUnit.SelectedIndex
+                 Assert.Equal({0.1, 0.7, 3, 80}, {e.ECCoolingValue, e.ECHeatingValue, e.EECoolingValue, e.EEHeatingValue})
+                 Assert.Equal(ClsEcono.ClsEconomics.CostUnitNames(e.ECHeatingUnit), p.ECHeatingUnit.Text)
+                 Assert.Equal(ClsEcono.ClsEconomics.CoolingEfficiencyUnitNames(e.EECoolingUnit), p.EECoolingUnit.Text)
+                 Assert.Equal({60.0, 90.0}, {CDbl(p.EEBlowerValue.Text), CDbl(p.EEMotorValue.Text)})
 
-        e.cfmSW = 5000 : e.cfmEW = 5000 : e.DBEW = 21 : e.HumEW = 30 : e.SEffecW = 75 : e.LEffecW = 65
-        e.Calculs()
-        Assert.False(e.Err)
-        Assert.True(e.SECostHeatWR > 0)
+                 e.cfmSW = 5000 : e.cfmEW = 5000 : e.DBEW = 21 : e.HumEW = 30 : e.SEffecW = 75 : e.LEffecW = 65
+                 e.Calculs()
+                 Assert.False(e.Err)
+                 Assert.True(e.SECostHeatWR > 0)
+             End Sub)
     End Sub
 
     ''' <summary>
@@ -81,19 +87,21 @@ Public Class MiniTabsPlainTests
     ''' </summary>
     <Fact>
     Public Sub ChangeLanguageFrenchPaintsTheFrenchCaptions()
-        Using f As New Form
-            Dim p As New MiniTabsEcono.MiniTabsPlain
-            p.BackColor = Color.White
-            f.Controls.Add(p)
-            f.Show()
-            p.Language = "En-US"
-            Dim En As Bitmap = Strip(p)
-            p.ChangeLanguage("FR-CA")
-            Dim Fr As Bitmap = Strip(p)
-            Assert.True(Same(Fr, Caption("Spécifications", "Conditions")))
-            Assert.True(Same(En, Caption("Specifications", "Conditions")))
-            Assert.False(Same(En, Fr))
-        End Using
+        OnUi(Sub()
+                 Using f As New Form
+                     Dim p As New MiniTabsEcono.MiniTabsPlain
+                     p.BackColor = Color.White
+                     f.Controls.Add(p)
+                     f.Show()
+                     p.Language = "En-US"
+                     Dim En As Bitmap = Strip(p)
+                     p.ChangeLanguage("FR-CA")
+                     Dim Fr As Bitmap = Strip(p)
+                     Assert.True(Same(Fr, Caption("Spécifications", "Conditions")))
+                     Assert.True(Same(En, Caption("Specifications", "Conditions")))
+                     Assert.False(Same(En, Fr))
+                 End Using
+             End Sub)
     End Sub
 
     Private Function Strip(p As MiniTabsEcono.MiniTabsPlain) As Bitmap

@@ -32,124 +32,136 @@ Public Class MiniTabsTests
 
     <Fact>
     Public Sub EachProductTypeShowsItsPanel()
-        Dim mt = Loaded()
-        Dim panels As New Dictionary(Of Tabs.ProdType, Panel) From {{Tabs.ProdType.Plate, mt.PlateTab1},
-            {Tabs.ProdType.Heatpipe, mt.HeatpipeTab1}, {Tabs.ProdType.WrapAround, mt.WrapAroundTab1}, {Tabs.ProdType.Wheel, mt.WheelTab1}}
-        Dim bmp As New Bitmap(mt.Width, mt.Height)
-        For Each shown In panels
-            mt.ProductType = shown.Key
-            mt.RefreshIt()
-            For Each p In panels.Values
-                Assert.Equal(p Is shown.Value, p.Visible)
-            Next
-            mt.DrawToBitmap(bmp, New Rectangle(0, 0, mt.Width, mt.Height))
-        Next
-        ' The season header and the tab strip are painted with their pictures (white
-        ' placeholders): the Summer icon and the first tab picture.
-        Assert.Equal(Color.White.ToArgb, bmp.GetPixel(108, 12).ToArgb)
-        Assert.Equal(Color.White.ToArgb, bmp.GetPixel(20, 50).ToArgb)
-        mt.FindForm().Dispose()
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 Dim panels As New Dictionary(Of Tabs.ProdType, Panel) From {{Tabs.ProdType.Plate, mt.PlateTab1},
+                     {Tabs.ProdType.Heatpipe, mt.HeatpipeTab1}, {Tabs.ProdType.WrapAround, mt.WrapAroundTab1}, {Tabs.ProdType.Wheel, mt.WheelTab1}}
+                 Dim bmp As New Bitmap(mt.Width, mt.Height)
+                 For Each shown In panels
+                     mt.ProductType = shown.Key
+                     mt.RefreshIt()
+                     For Each p In panels.Values
+                         Assert.Equal(p Is shown.Value, p.Visible)
+                     Next
+                     mt.DrawToBitmap(bmp, New Rectangle(0, 0, mt.Width, mt.Height))
+                 Next
+                 ' The season header and the tab strip are painted with their pictures (white
+                 ' placeholders): the Summer icon and the first tab picture.
+                 Assert.Equal(Color.White.ToArgb, bmp.GetPixel(108, 12).ToArgb)
+                 Assert.Equal(Color.White.ToArgb, bmp.GetPixel(20, 50).ToArgb)
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub UnitChangeConvertsShownValue()
-        Dim mt = Loaded()
-        mt.cboPlateType.SelectedItem = "ICS1"
-        Dim reported As Integer = 0
-        AddHandler mt.ProductPropertiesChanged, Sub(s) reported += 1
-        Assert.Equal(5000, CDbl(mt.genOAAirFlowS.Text))
-        mt.genOAAirflowUnit.SelectedIndex = 1
-        Assert.Equal(2359.7, CDbl(mt.genOAAirFlowS.Text))
-        Assert.Equal(2359.7, CDbl(mt.genOAAirFlowW.Text))
-        mt.genOAAirflowUnit.SelectedIndex = 0
-        Assert.Equal(5000, CDbl(mt.genOAAirFlowS.Text))
-        ' The rewritten texts are not reported as changes made by the user.
-        Assert.Equal(0, reported)
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 mt.cboPlateType.SelectedItem = "ICS1"
+                 Dim reported As Integer = 0
+                 AddHandler mt.ProductPropertiesChanged, Sub(s) reported += 1
+                 Assert.Equal(5000, CDbl(mt.genOAAirFlowS.Text))
+                 mt.genOAAirflowUnit.SelectedIndex = 1
+                 Assert.Equal(2359.7, CDbl(mt.genOAAirFlowS.Text))
+                 Assert.Equal(2359.7, CDbl(mt.genOAAirFlowW.Text))
+                 mt.genOAAirflowUnit.SelectedIndex = 0
+                 Assert.Equal(5000, CDbl(mt.genOAAirFlowS.Text))
+                 ' The rewritten texts are not reported as changes made by the user.
+                 Assert.Equal(0, reported)
 
-        ' Heat pipe symmetric lengths follow the fin length unit, and a plain refill leaves them.
-        mt.ProductType = Tabs.ProdType.Heatpipe
-        mt.HPSym.Checked = False
-        mt.HPSymSlength.Text = 20
-        Assert.Equal(72, CDbl(mt.HPSymElength.Text))
-        mt.FillDefaultValues()
-        Assert.Equal(20, CDbl(mt.HPSymSlength.Text))
-        mt.HPFinslengthUnit.SelectedIndex = 0
-        Assert.Equal(508.0, CDbl(mt.HPSymSlength.Text), 1)
-        Assert.Equal(1828.8, CDbl(mt.HPSymElength.Text), 1)
-        mt.HPFinslengthUnit.SelectedIndex = 1
-        Assert.Equal({96.0, 20.0, 72.0}, {CDbl(mt.HPFinslength.Text), CDbl(mt.HPSymSlength.Text), CDbl(mt.HPSymElength.Text)})
-        mt.FindForm().Dispose()
+                 ' Heat pipe symmetric lengths follow the fin length unit, and a plain refill leaves them.
+                 mt.ProductType = Tabs.ProdType.Heatpipe
+                 mt.HPSym.Checked = False
+                 mt.HPSymSlength.Text = 20
+                 Assert.Equal(72, CDbl(mt.HPSymElength.Text))
+                 mt.FillDefaultValues()
+                 Assert.Equal(20, CDbl(mt.HPSymSlength.Text))
+                 mt.HPFinslengthUnit.SelectedIndex = 0
+                 Assert.Equal(508.0, CDbl(mt.HPSymSlength.Text), 1)
+                 Assert.Equal(1828.8, CDbl(mt.HPSymElength.Text), 1)
+                 mt.HPFinslengthUnit.SelectedIndex = 1
+                 Assert.Equal({96.0, 20.0, 72.0}, {CDbl(mt.HPFinslength.Text), CDbl(mt.HPSymSlength.Text), CDbl(mt.HPSymElength.Text)})
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub SeasonHeaderClickRaisesSeasonChangedUnlessLocked()
-        Dim mt = Loaded()
-        Dim got As New List(Of Tabs.Season)
-        AddHandler mt.SeasonChanged, Sub(s, season) got.Add(season)
-        ClickAt(mt, 180, 10)
-        Assert.Empty(got)
-        mt.SeasonLocked = False
-        ClickAt(mt, 180, 10)
-        ClickAt(mt, 50, 10)
-        Assert.Equal({Tabs.Season.Winter, Tabs.Season.Summer}, got.ToArray())
-        mt.FindForm().Dispose()
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 Dim got As New List(Of Tabs.Season)
+                 AddHandler mt.SeasonChanged, Sub(s, season) got.Add(season)
+                 ClickAt(mt, 180, 10)
+                 Assert.Empty(got)
+                 mt.SeasonLocked = False
+                 ClickAt(mt, 180, 10)
+                 ClickAt(mt, 50, 10)
+                 Assert.Equal({Tabs.Season.Winter, Tabs.Season.Summer}, got.ToArray())
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub PlateChoiceRaisesPlateSelChangedWithItsDescription()
-        Dim mt = Loaded()
-        Dim got As New List(Of String)
-        AddHandler mt.PlateSelChanged, Sub(s, plate) got.Add(plate)
-        ' IPE6-IP and SAM are not listed by default, so IPE6-PM is the seventh entry.
-        mt.cboPlateType.SelectedItem = "IPE6-PM"
-        Assert.Equal({"IPE6-PM"}, got.ToArray())
-        Assert.Equal("Commercial Enthalpy core IPE6-PM", Ctl(mt, "txtPlateDescription").Text)
-        mt.FindForm().Dispose()
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 Dim got As New List(Of String)
+                 AddHandler mt.PlateSelChanged, Sub(s, plate) got.Add(plate)
+                 ' IPE6-IP and SAM are not listed by default, so IPE6-PM is the seventh entry.
+                 mt.cboPlateType.SelectedItem = "IPE6-PM"
+                 Assert.Equal({"IPE6-PM"}, got.ToArray())
+                 Assert.Equal("Commercial Enthalpy core IPE6-PM", Ctl(mt, "txtPlateDescription").Text)
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub PlateListsAndResetBypass()
-        Dim mt = Loaded()
-        mt.cboPlateType.SelectedItem = "Milazo"
-        ' The spacing list is filled, so the model's default height, side and spacing are chosen.
-        Assert.Equal({72, 33.46, 0.209}, {CDbl(mt.PLHeight.Text), CDbl(mt.PLSSide.Text), CDbl(mt.PLSpacing.Text)})
-        Assert.Equal(5, mt.PLSpacing.Items.Count)
-        ' The end side, disabled for Milazo, follows the start side.
-        mt.PLSSide.SelectedIndex = 4
-        Assert.Equal(4, mt.PLESide.SelectedIndex)
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 mt.cboPlateType.SelectedItem = "Milazo"
+                 ' The spacing list is filled, so the model's default height, side and spacing are chosen.
+                 Assert.Equal({72, 33.46, 0.209}, {CDbl(mt.PLHeight.Text), CDbl(mt.PLSSide.Text), CDbl(mt.PLSpacing.Text)})
+                 Assert.Equal(5, mt.PLSpacing.Items.Count)
+                 ' The end side, disabled for Milazo, follows the start side.
+                 mt.PLSSide.SelectedIndex = 4
+                 Assert.Equal(4, mt.PLESide.SelectedIndex)
 
-        mt.PLBypassS.Checked = True
-        mt.PLSideChk.Checked = True
-        mt.PLSpecified.Checked = True
-        mt.PLBypassWidth.Text = 6
-        Assert.True(mt.PLBypassWidth.Enabled)
-        CType(Ctl(mt, "Button1"), Button).PerformClick()
-        Assert.False(mt.PLBypassS.Checked Or mt.PLBypassE.Checked Or mt.PLSideChk.Checked Or mt.PLMiddleChk.Checked Or mt.PLSpecified.Checked)
-        Assert.Equal("0", mt.PLBypassWidth.Text)
-        Assert.False(mt.PLBypassWidth.Enabled)
-        mt.FindForm().Dispose()
+                 mt.PLBypassS.Checked = True
+                 mt.PLSideChk.Checked = True
+                 mt.PLSpecified.Checked = True
+                 mt.PLBypassWidth.Text = 6
+                 Assert.True(mt.PLBypassWidth.Enabled)
+                 CType(Ctl(mt, "Button1"), Button).PerformClick()
+                 Assert.False(mt.PLBypassS.Checked Or mt.PLBypassE.Checked Or mt.PLSideChk.Checked Or mt.PLMiddleChk.Checked Or mt.PLSpecified.Checked)
+                 Assert.Equal("0", mt.PLBypassWidth.Text)
+                 Assert.False(mt.PLBypassWidth.Enabled)
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 
     <Fact>
     Public Sub MetricSizesFollowTheInchRules()
-        Dim mt = Loaded()
-        ' ICS1 at 9 in (228.6 mm) offers two spacings.
-        mt.cboPlateType.SelectedItem = "ICS1"
-        mt.PLSSideUnit.SelectedIndex = 0
-        mt.PLSpacingUnit.SelectedIndex = 0
-        mt.PLHeightUnit.SelectedIndex = 0
-        mt.PLHeight.Text = "228.6"
-        Assert.Equal(2, mt.PLSpacing.Items.Count)
+        OnUi(Sub()
+                 Dim mt = Loaded()
+                 ' ICS1 at 9 in (228.6 mm) offers two spacings.
+                 mt.cboPlateType.SelectedItem = "ICS1"
+                 mt.PLSSideUnit.SelectedIndex = 0
+                 mt.PLSpacingUnit.SelectedIndex = 0
+                 mt.PLHeightUnit.SelectedIndex = 0
+                 mt.PLHeight.Text = "228.6"
+                 Assert.Equal(2, mt.PLSpacing.Items.Count)
 
-        ' Wheel field installation: fixed off at 48 in, free at 62 in, fixed on at 132 in, in mm too.
-        mt.ProductType = Tabs.ProdType.Wheel
-        mt.whDiameterUnit.SelectedIndex = 0
-        For Each c In {New With {.Index = 0, .Enabled = False, .Checked = False},
-                       New With {.Index = 2, .Enabled = True, .Checked = False},
-                       New With {.Index = 10, .Enabled = False, .Checked = True}}
-            mt.whDiameter.SelectedIndex = c.Index
-            Assert.Equal({c.Enabled, c.Checked}, {mt.whFieldInsta.Enabled, mt.whFieldInsta.Checked})
-        Next
-        mt.FindForm().Dispose()
+                 ' Wheel field installation: fixed off at 48 in, free at 62 in, fixed on at 132 in, in mm too.
+                 mt.ProductType = Tabs.ProdType.Wheel
+                 mt.whDiameterUnit.SelectedIndex = 0
+                 For Each c In {New With {.Index = 0, .Enabled = False, .Checked = False},
+                                New With {.Index = 2, .Enabled = True, .Checked = False},
+                                New With {.Index = 10, .Enabled = False, .Checked = True}}
+                     mt.whDiameter.SelectedIndex = c.Index
+                     Assert.Equal({c.Enabled, c.Checked}, {mt.whFieldInsta.Enabled, mt.whFieldInsta.Checked})
+                 Next
+                 mt.FindForm().Dispose()
+             End Sub)
     End Sub
 End Class

@@ -7,7 +7,8 @@ Imports System.Threading
 ''' Runs the program's main form as My.Application makes it, behind the licence: the stored key fails
 ''' the licence check, so the form starts with no feature, and a test gives it the licence's feature
 ''' bits through GetOptions. The program's default form instance belongs to the thread that made it,
-''' so every test body runs on that one thread. Message boxes and file dialogs are answered as a user
+''' so every test body runs on that one thread; so does every test that makes a control, since Mono's
+''' Windows Forms and GDI+ can crash when two threads use them at once. Message boxes and file dialogs are answered as a user
 ''' would.
 ''' </summary>
 Friend Module Program
