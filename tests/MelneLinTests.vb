@@ -10,7 +10,7 @@ Public Class MelneLinTests
     Public Sub StartShowsActivationAndCancelEnds()
         Dim Home As String = IO.Path.Combine(Scratch, "start")
         ' The Activation dialog waits for an answer; its Cancel button ends the program.
-        Dim Output As String = RunProgram(Home, "mono $EXE & P=$!; sleep 15; kill -0 $P && echo WAITING; press Cancel; sleep 5; kill -0 $P 2>/dev/null || echo ENDED")
+        Dim Output As String = RunProgram(Home, "mono $EXE & P=$!; sleep 15; kill -0 $P && echo WAITING; press Cancel; wait $P; echo ENDED")
         Assert.Contains("WAITING", Output)
         Assert.Contains("ENDED", Output)
         Assert.Equal("", Stored(StoredSettings(Home), "Key"))
@@ -31,7 +31,7 @@ Public Class MelneLinTests
         IO.File.WriteAllText(Config, "<?xml version=""1.0"" encoding=""utf-8""?><configuration><userSettings><MelneLin.My.MySettings>" & Names & "</MelneLin.My.MySettings></userSettings></configuration>")
         Assert.Equal("Registered", Stored(StoredSettings(Home), "UserCoName"))
         ' Reset infos asks, clears the registration, says so and ends the program.
-        Dim Output As String = RunProgram(Home, "mono $EXE & P=$!; press 'Reset infos'; press Yes; press OK; sleep 5; kill -0 $P 2>/dev/null || echo ENDED")
+        Dim Output As String = RunProgram(Home, "mono $EXE & P=$!; press 'Reset infos'; press Yes; press OK; wait $P; echo ENDED")
         Assert.Contains("ENDED", Output)
         Dim Doc As Xml.XmlDocument = StoredSettings(Home)
         For Each Name In {"UserFirstName", "UserLastName", "UserCoName", "EmailAdress", "Key"}

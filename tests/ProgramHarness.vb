@@ -8,8 +8,8 @@ Imports System.Threading
 ''' the licence check, so the form starts with no feature, and a test gives it the licence's feature
 ''' bits through GetOptions. The program's default form instance belongs to the thread that made it,
 ''' so every test body runs on that one thread; so does every test that makes a control, since Mono's
-''' Windows Forms and GDI+ can crash when two threads use them at once. Message boxes and file dialogs are answered as a user
-''' would.
+''' Windows Forms and GDI+ can crash when two threads use them at once. Message boxes and file
+''' dialogs are answered as a user would.
 ''' </summary>
 Friend Module Program
     Private Ui As Control
@@ -24,8 +24,6 @@ Friend Module Program
         ' A home of the tests' own: the file dialogs browse it, and the program stores its settings there.
         Environment.SetEnvironmentVariable("HOME", Scratch)
         IO.Directory.CreateDirectory(Scratch)
-        ' Each run starts from the settings of a first start, whatever an earlier run stored.
-        MelneLin.My.Settings.Reset()
     End Sub
 
     Private ReadOnly Work As New Concurrent.BlockingCollection(Of Action)
@@ -41,6 +39,10 @@ Friend Module Program
         If Stuck Then Throw New TimeoutException("An earlier test left the form's thread waiting.")
         If Ui Is Nothing Then
             Dim T As New Thread(Sub()
+                                    ' Each run starts from the settings of a first start, whatever an earlier run stored.
+                                    ' Made on this thread: My.Settings makes My.Application, whose Windows Forms
+                                    ' start on another thread left this one waiting now and then.
+                                    MelneLin.My.Settings.Reset()
                                     Ui = New Control()
                                     Ui.CreateControl()
                                     ' What an event handler throws fails the test instead of opening Mono's error dialog.
@@ -160,12 +162,14 @@ Friend Module Program
 
     ''' <summary>
     ''' Runs Script on a display of its own with a fresh home folder and returns its output. The
-    ''' script starts the built program with $EXE and clicks a button with press and its caption
-    ''' (Mono names each control's window after its text).
+    ''' script starts the built program with $EXE, waits for a window with find and clicks a button
+    ''' with press, each by its caption (Mono names each control's window after its text). xdotool's
+    ''' search ends with an X error when a window goes while it looks, so find looks again.
     ''' </summary>
     Function RunProgram(Home As String, Script As String, ParamArray Args() As String) As String
         Dim Exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "010_MelneLin", "src", "bin", "Debug", "net48", "MelneLin.exe"))
-        Dim Press As String = "press() { W=$(xdotool search --sync --onlyvisible --name ""^$1$"" | sort -n | tail -1); sleep 1; xdotool mousemove --window $W 3 3 click 1; }; "
+        Dim Press As String = "find() { W=; until [ -n ""$W"" ]; do W=$(xdotool search --sync --onlyvisible --name ""^$1$"" 2>/dev/null | sort -n | tail -1); done; }; " &
+            "press() { find ""$1""; sleep 1; xdotool mousemove --window $W 3 3 click 1; }; "
         ' Ended after 4 minutes, with all it started, if a window it waits for never shows.
         Dim Info As New ProcessStartInfo("timeout", "-k 10 240 xvfb-run -a -s ""-screen 0 1280x1024x24"" bash -c """ & (Press & Script).Replace("""", "\""") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = IO.Path.GetDirectoryName(Exe)}
         Info.EnvironmentVariables("HOME") = Home

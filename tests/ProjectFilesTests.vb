@@ -135,7 +135,7 @@ Public Class ProjectFilesTests
                  Assert.False(F.ButtonBar1.SaveEnabled)
              End Sub)
         ' The wheel's inputs show only once the project is open.
-        Dim Output As String = RunProgram(Home, "eval ""mono $EXE &""; P=$!; timeout 60 xdotool search --sync --onlyvisible --name '^Wheel diameter:$' >/dev/null && echo OPENED; kill $P", Project)
+        Dim Output As String = RunProgram(Home, "eval ""mono $EXE &""; P=$!; find 'Wheel diameter:'; echo OPENED; kill $P", Project)
         Assert.Contains("OPENED", Output)
     End Sub
 
