@@ -84,14 +84,8 @@ Public Class MelneLinTests
         OnUi(Sub()
                  Dim F As MelneLin.MainForm = MainForm()
                  For Each Product In {"Plate", "Milazo", "Wheel", "Heatpipe", "Wrap Around"}
-                     Dim Index As Integer = Array.IndexOf({"", "Plate", "Wheel", "Heatpipe", "Wrap Around"}, Product)
-                     If Index = 1 Or Product = "Milazo" Then
-                         F.ProductTypeHX1.SelectedIndex = 1
-                         F.MiniTabs1.cboPlateType.SelectedItem = If(Product = "Milazo", "Milazo", "IPE6-PM")
-                         Index = 1
-                     End If
-                     SelectProduct(F, Index)
-                     Dim Calculated As Object = Choose(Index, If(Product = "Milazo", CObj(F.ClsCalculs.ClsMilazoSUMMER), F.ClsCalculs.ClsPlateSUMMER), F.ClsCalculs.ClsWhSUMMER, F.ClsCalculs.ClsPipeSUMMER, F.ClsCalculs.ClsPipeSUMMER)
+                     SelectProduct(F, ChooseProduct(F, Product))
+                     Dim Calculated As Object = SummerCalculation(F, Product)
                      Assert.False(F.ErrorPresentS, Product & ": " & F.ErrorPresentMsgS & String.Join(",", {F.MiniTabs1.PLHeight.Text, F.MiniTabs1.PLSSide.Text, F.MiniTabs1.PLESide.Text, F.MiniTabs1.PLSpacing.Text, F.MiniTabs1.genOAAirFlowS.Text, F.MiniTabs1.PLHeightUnit.Text, F.MiniTabs1.genOAAirflowUnit.Text}))
                      Assert.NotEqual("", Calculated.Model)
                      Assert.Equal(Calculated.Model, F.ModelNumber)

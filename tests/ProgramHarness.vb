@@ -138,6 +138,22 @@ Friend Module Program
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Chooses Product as a user does ("Plate" the IPE6-PM plate, "Milazo", "Wheel", "Heatpipe" or
+    ''' "Wrap Around") and returns its index in the product list.
+    ''' </summary>
+    Function ChooseProduct(F As MelneLin.MainForm, Product As String) As Integer
+        Dim Index As Integer = Math.Max(1, Array.IndexOf({"Milazo", "Plate", "Wheel", "Heatpipe", "Wrap Around"}, Product))
+        F.ProductTypeHX1.SelectedIndex = Index
+        If Index = 1 Then F.MiniTabs1.cboPlateType.SelectedItem = If(Product = "Milazo", "Milazo", "IPE6-PM")
+        Return Index
+    End Function
+
+    ''' <summary>The summer calculation object that the chosen product's refresh fills.</summary>
+    Function SummerCalculation(F As MelneLin.MainForm, Product As String) As Object
+        Return Choose(F.ProductTypeHX1.SelectedIndex, If(Product = "Milazo", CObj(F.ClsCalculs.ClsMilazoSUMMER), F.ClsCalculs.ClsPlateSUMMER), F.ClsCalculs.ClsWhSUMMER, F.ClsCalculs.ClsPipeSUMMER, F.ClsCalculs.ClsPipeSUMMER)
+    End Function
+
     Function DrawnImage(C As Control) As Bitmap
         Dim Bmp As New Bitmap(C.Width, C.Height)
         C.DrawToBitmap(Bmp, New Rectangle(0, 0, C.Width, C.Height))

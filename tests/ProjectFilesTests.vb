@@ -144,12 +144,8 @@ Public Class ProjectFilesTests
         OnUi(Sub()
                  Dim F As MelneLin.MainForm = MainForm()
                  For Each Product In {"Plate", "Milazo", "Wheel", "Heatpipe", "Wrap Around"}
-                     Dim Index As Integer = Math.Max(1, Array.IndexOf({"Milazo", "Plate", "Wheel", "Heatpipe", "Wrap Around"}, Product))
-                     F.ProductTypeHX1.SelectedIndex = Index
-                     If Index = 1 Then
-                         F.MiniTabs1.cboPlateType.SelectedItem = If(Product = "Milazo", "Milazo", "IPE6-PM")
-                         F.MiniTabs1.PLSpacingUnit.SelectedIndex = 0
-                     End If
+                     Dim Index As Integer = ChooseProduct(F, Product)
+                     If Index = 1 Then F.MiniTabs1.PLSpacingUnit.SelectedIndex = 0
                      ' Airflows in l/s, and a heat pipe wider than one unit.
                      For Each Unit As ComboBox In {F.MiniTabs1.genOAAirflowUnit, F.MiniTabs1.genRAAirflowUnit, F.MiniTabs1.USOAAirflowUnit}
                          Unit.SelectedIndex = 1
@@ -161,7 +157,7 @@ Public Class ProjectFilesTests
                      SelectProduct(F, Index)
                      ' Metric reports, whatever unit system the last session used.
                      If F.ClsCalculs.VarUnit <> MelneLin.clsInterClass.UnitType.Metric Then Press(F, "btn5")
-                     Dim Calculated As Object = Choose(Index, If(Product = "Milazo", CObj(F.ClsCalculs.ClsMilazoSUMMER), F.ClsCalculs.ClsPlateSUMMER), F.ClsCalculs.ClsWhSUMMER, F.ClsCalculs.ClsPipeSUMMER, F.ClsCalculs.ClsPipeSUMMER)
+                     Dim Calculated As Object = SummerCalculation(F, Product)
 
                      Dim Report As Dictionary(Of String, String) = PrintedReport(F)
                      Assert.Equal(F.ModelNumber & If(Index = 3, " (Multiple units)", ""), Report("Model"))
