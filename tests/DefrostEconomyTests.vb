@@ -34,6 +34,24 @@ Public Class DefrostEconomyTests
     End Function
 
     <Fact>
+    Public Sub DefrostTabShowsTheProjectTexts()
+        OnUi(Sub()
+                 Dim F As MelneLin.MainForm = MainForm()
+                 Dim Shown = Function() {F.Label1.Text, F.Label2.Text, F.Label3.Text, F.Label4.Text}
+                 Assert.Equal({"", "", "", ""}, Shown())
+                 F.txtProject.Text = "Tower"
+                 F.txtUnit.Text = "AHU-1"
+                 F.txtClient.Text = "Acme"
+                 F.txtQuote.Text = "Q-12"
+                 Assert.Equal({"Tower", "AHU-1", "Acme", "Q-12"}, Shown())
+                 ' New empties them again.
+                 AnswerNext(MsgBoxResult.No)
+                 CallMember(F.ButtonBar1, "btn1_MouseClick", F.ButtonBar1, Click)
+                 Assert.Equal({"", "", "", ""}, Shown())
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DefrostHoldsTheSetPointOrTheSpeed()
         OnUi(Sub()
                  Dim F As MelneLin.MainForm = MainForm(512)

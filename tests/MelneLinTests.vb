@@ -19,6 +19,19 @@ Public Class MelneLinTests
     End Sub
 
     <Fact>
+    Public Sub RegistrationComesBackAtTheNextStart()
+        Dim Home As String = IO.Path.Combine(Scratch, "registration")
+        ' The four fields typed, the request asked for (its file dialog cancelled), then Cancel.
+        RunProgram(Home, "mono $EXE & P=$!; find Cancel; find ' '; xdotool mousemove --window $W 200 65 click 1; " &
+                   "for T in Ann Tremblay Acme ann@acme.com; do xdotool type --delay 50 $T; xdotool key Tab; done; " &
+                   "press 'Create Activation request PDF'; find 'Save As'; press Cancel; sleep 2; press Cancel; wait $P")
+        Assert.Equal("Acme", Stored(StoredSettings(Home), "UserCoName"))
+        ' The next start holds them, so Ok finds only the key wrong and asks whether to go on.
+        Dim Output As String = RunProgram(Home, "mono $EXE & P=$!; press Ok; sleep 5; xdotool search --onlyvisible --name '^Yes$' >/dev/null && echo HELD; kill $P")
+        Assert.Contains("HELD", Output)
+    End Sub
+
+    <Fact>
     Public Sub ResetInfosClearsTheRegistration()
         Dim Home As String = IO.Path.Combine(Scratch, "reset")
         RunProgram(Home, "mono $EXE & P=$!; press Cancel; wait $P")

@@ -175,15 +175,11 @@ Public Class ProjectFilesTests
     End Sub
 
     ''' <summary>
-    ''' Prints the selection and reads the PDF back: each value under its prompt. On Mono the shell
-    ''' cannot open a document, so the last step of the print fails once the file is written.
+    ''' Prints the selection and reads the PDF back: each value under its prompt.
     ''' </summary>
     Private Shared Function PrintedReport(F As MelneLin.MainForm) As Dictionary(Of String, String)
         Dim Before As String() = IO.Directory.GetFiles(IO.Path.GetTempPath(), "*.pdf")
-        Try
-            Press(F, "btn4")
-        Catch ex As Exception When TypeOf ex.GetBaseException() Is System.ComponentModel.Win32Exception
-        End Try
+        Press(F, "btn4")
         Dim Pdf As String = Assert.Single(IO.Directory.GetFiles(IO.Path.GetTempPath(), F.ClsCalculs.ModelNo.Replace("/", "_") & "_SUMMER_*.pdf").Except(Before))
         Dim Texts As String() = System.Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(Pdf, System.Text.Encoding.GetEncoding(28591)), "\(((?:\\.|[^\\)])*)\) Tj").Cast(Of System.Text.RegularExpressions.Match) _
             .Select(Function(M) System.Text.RegularExpressions.Regex.Replace(M.Groups(1).Value, "\\([0-7]{3}|.)", Function(E) If(E.Groups(1).Length = 3, ChrW(Convert.ToInt32(E.Groups(1).Value, 8)).ToString, E.Groups(1).Value))).ToArray()

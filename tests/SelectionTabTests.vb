@@ -202,4 +202,52 @@ Public Class SelectionTabTests
                  Assert.InRange(F.ClsCalculs.ClsPlateSUMMER.SP3, 248, 250)
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AnEmptiedFieldStaysEmptyAndAsksForARefresh()
+        OnUi(Sub()
+                 Dim F As MelneLin.MainForm = MainForm()
+                 SelectProduct(F, 2)
+                 Dim Reported As Integer
+                 AddHandler F.MiniTabs1.ProductPropertiesChanged, Sub(s) Reported += 1
+                 F.MiniTabs1.genOAAirFlowS.Text = ""
+                 Assert.Equal("", F.MiniTabs1.genOAAirFlowS.Text)
+                 Assert.Equal(1, Reported)
+                 Assert.True(CBool(FieldValue(F, "SelectionChanged")))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub APlateIsRefreshedOnlyOnceItsTypeIsChosen()
+        OnUi(Sub()
+                 Dim F As MelneLin.MainForm = MainForm()
+                 F.ProductTypeHX1.SelectedIndex = 1
+                 Assert.False(F.btnRefreshHX1.Enabled)
+                 F.MiniTabs1.cboPlateType.SelectedItem = "ICE2"
+                 Assert.True(F.btnRefreshHX1.Enabled)
+                 F.ProductTypeHX1.SelectedIndex = 2
+                 F.ProductTypeHX1.SelectedIndex = 1
+                 Assert.True(F.btnRefreshHX1.Enabled)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuoteHandsItsAddressToTheDesktop()
+        ' With no desktop to claim it, xdg-open hands an address to $BROWSER: here a script that writes it down.
+        Dim Opened As String = IO.Path.Combine(Scratch, "opened.txt")
+        Dim Browser As String = IO.Path.Combine(Scratch, "browser.sh")
+        IO.File.WriteAllText(Browser, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & Opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Browser).WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", Browser)
+        OnUi(Sub()
+                 Dim F As MelneLin.MainForm = MainForm()
+                 SelectProduct(F, 2)
+                 CallMember(F, "btnQuoteHx1_Click", F.btnQuoteHx1, EventArgs.Empty)
+                 Dim Deadline As Date = Now.AddSeconds(60)
+                 While Not (IO.File.Exists(Opened) AndAlso IO.File.ReadAllText(Opened).EndsWith(vbLf)) And Now < Deadline
+                     Threading.Thread.Sleep(100)
+                 End While
+                 Assert.StartsWith("mailto:sales@examplecorp.example?subject=Quote%20request%3A%20" & Uri.EscapeDataString(F.ModelNumber), IO.File.ReadAllText(Opened))
+             End Sub)
+    End Sub
 End Class

@@ -48,7 +48,7 @@ Partial Public Class MiniTabs
         If sender.GetType().ToString = "System.Windows.Forms.TextBox" Then
             ' Assigning Text moves the caret, so its position is saved and restored afterwards.
             Dim start As Integer = sender.SelectionStart
-            sender.text = Replace(sender.text, IIf(DecimalSeparator = ".", ",", "."), DecimalSeparator)
+            sender.text = If(Replace(sender.text, IIf(DecimalSeparator = ".", ",", "."), DecimalSeparator), "")
 
             ' The caret is restored only when it still falls inside the new text.
             If sender.text.length > start Then

@@ -239,7 +239,7 @@ Public Class Activation
                 If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     'Critical, must call createPDF to finish the build.
                     doc.createPDF(SaveFileDialog1.FileName)
-                    System.Diagnostics.Process.Start(SaveFileDialog1.FileName)
+                    OpenOnDesktop(SaveFileDialog1.FileName)
                 End If
             Catch
                 MsgBox("An error occurs while saving!" & vbCrLf & "Verify that the file is not open before saving.", vbOKOnly, "Saving error")

@@ -280,8 +280,8 @@ Partial Public Class MainForm
         stream.Write(renderedBytes, 0, renderedBytes.Length)
         stream.Close()
 
-        ' Opens the finished file with whatever program the shell associates with .pdf.
-        System.Diagnostics.Process.Start(path)
+        ' Opens the finished file with whatever program the desktop associates with .pdf.
+        OpenOnDesktop(path)
     End Sub
 
     ''' <summary>

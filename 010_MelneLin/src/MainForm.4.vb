@@ -417,7 +417,7 @@ Partial Public Class MainForm
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(164, 19)
         Me.Label1.TabIndex = 206
-        Me.Label1.Text = "Label1"
+        Me.Label1.Text = ""
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label2
@@ -430,7 +430,7 @@ Partial Public Class MainForm
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(164, 19)
         Me.Label2.TabIndex = 207
-        Me.Label2.Text = "Label2"
+        Me.Label2.Text = ""
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label3
@@ -443,7 +443,7 @@ Partial Public Class MainForm
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(164, 19)
         Me.Label3.TabIndex = 208
-        Me.Label3.Text = "Label3"
+        Me.Label3.Text = ""
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label4
@@ -456,7 +456,7 @@ Partial Public Class MainForm
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(164, 19)
         Me.Label4.TabIndex = 209
-        Me.Label4.Text = "Label4"
+        Me.Label4.Text = ""
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Tab4

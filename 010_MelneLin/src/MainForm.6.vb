@@ -145,8 +145,13 @@ Partial Public Class MainForm
             MiniTabs1.ProductType = ProductTypeHX1.SelectedIndex
             MiniTabs1.RefreshIt()
         End If
-        btnRefreshHX1.Enabled = ProductTypeHX1.SelectedIndex > 0
+        ' A plate is refreshed once its plate type is chosen.
+        btnRefreshHX1.Enabled = ProductTypeHX1.SelectedIndex > 0 And (ProductTypeHX1.SelectedIndex <> clsInterClass.SelectedType.Plate Or MiniTabs1.cboPlateType.SelectedIndex <> -1)
         InputChanged(sender)
+    End Sub
+
+    Private Sub MiniTabs1_PlateSelChanged(ByVal sender As Object, ByVal PlateType As String) Handles MiniTabs1.PlateSelChanged
+        btnRefreshHX1.Enabled = ProductTypeHX1.SelectedIndex > 0
     End Sub
 
     Private Sub MiniTabs1_SeasonChanged(ByVal sender As Object, ByVal s As MiniTabs.MiniTabs.Season) Handles MiniTabs1.SeasonChanged
@@ -168,6 +173,11 @@ Partial Public Class MainForm
     Private Sub ProjectBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtProject.TextChanged, txtUnit.TextChanged, txtClient.TextChanged, txtQuote.TextChanged
         ProjectModified = True
         ButtonBar1.SaveEnabled = True
+        ' The Defrost tab shows the same project texts.
+        Label1.Text = txtProject.Text
+        Label2.Text = txtUnit.Text
+        Label3.Text = txtClient.Text
+        Label4.Text = txtQuote.Text
     End Sub
 
     Private Sub dspTxtCurrencyHX1_CurrencyChanged(ByVal Curr As prjCurrencyBar.CurrencyBar.CurencyType) Handles dspTxtCurrencyHX1.CurrencyChanged
@@ -203,15 +213,15 @@ Partial Public Class MainForm
     ' Quote and product information are asked of the sales address the program holds, naming the
     ' selection; the website is that address's domain.
     Private Sub btnQuoteHx1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuoteHx1.Click
-        System.Diagnostics.Process.Start("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Quote request: " & ModelNumber & " (" & txtProject.Text & ")"))
+        OpenOnDesktop("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Quote request: " & ModelNumber & " (" & txtProject.Text & ")"))
     End Sub
 
     Private Sub btnProdInfoHX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnProdInfoHX1.Click
-        System.Diagnostics.Process.Start("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Specification sheet: " & ModelNumber))
+        OpenOnDesktop("mailto:sales@examplecorp.example?subject=" & Uri.EscapeDataString("Specification sheet: " & ModelNumber))
     End Sub
 
     Private Sub btnWebSiteHX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWebSiteHX1.Click
-        System.Diagnostics.Process.Start("http://www.examplecorp.example")
+        OpenOnDesktop("http://www.examplecorp.example")
     End Sub
 
     ''' <summary>

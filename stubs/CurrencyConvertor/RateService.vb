@@ -73,14 +73,14 @@ End Class
 
 Module Program
     ''' <summary>Serves on the prefix given first (default below) with the rates file given second (default
-    ''' rates.csv beside the program) until stdin closes or a key is pressed.</summary>
+    ''' rates.csv beside the program) until a key is pressed, or, where its input is not a console, until it is stopped.</summary>
     Sub Main(ByVal args() As String)
         Dim prefix As String = If(args.Length > 0, args(0), "http://127.0.0.1:8731/CurrencyConvertor.asmx/")
         Dim ratesFile As String = If(args.Length > 1, args(1), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "rates.csv"))
         Dim service As New RateService(prefix, ratesFile)
         service.Start()
         Console.WriteLine("Serving " & prefix)
-        If Console.IsInputRedirected Then Console.In.ReadToEnd() Else Console.ReadKey(True)
+        If Console.IsInputRedirected Then Thread.Sleep(Timeout.Infinite) Else Console.ReadKey(True)
         service.Stop()
     End Sub
 End Module

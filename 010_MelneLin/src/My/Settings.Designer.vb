@@ -286,7 +286,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://www.webservicex.net/CurrencyConvertor.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/CurrencyConvertor.asmx")>  _
         Public Property ExchangeRateService() As String
             Get
                 Return CType(Me("ExchangeRateService"),String)
