@@ -42,7 +42,10 @@ Friend Module Program
                                     ' Each run starts from the settings of a first start, whatever an earlier run stored.
                                     ' Made on this thread: My.Settings makes My.Application, whose Windows Forms
                                     ' start on another thread left this one waiting now and then.
-                                    MelneLin.My.Settings.Reset()
+                                    ' Mono's Settings.Reset keeps what the settings file holds, so each setting is given its default.
+                                    For Each Setting As Configuration.SettingsProperty In MelneLin.My.Settings.Properties
+                                        MelneLin.My.Settings(Setting.Name) = New Configuration.SettingsPropertyValue(Setting).PropertyValue
+                                    Next
                                     Ui = New Control()
                                     Ui.CreateControl()
                                     ' What an event handler throws fails the test instead of opening Mono's error dialog.
