@@ -11,9 +11,10 @@ Public Class clsDraw
 
         Dim pad As Integer  'Line soll durch pad etwas kürzer dargestellt werden
         pad = 1
-        Dim p As New Pen(Color.FromArgb(150, 255, 50, 50), 3)
-        ' Both ends are at y = 4, so the line is horizontal.
-        e.Graphics.DrawLine(p, SelectedTab.x1 + 1 - pad, PosXL + 1 + pad, SelectedTab.x2 - 3 + pad, PosYL + 1 + pad)   'Unterstrich der gewählten Tabheader zeichnen
+        Using p As New Pen(Color.FromArgb(150, 255, 50, 50), 3)
+            ' Both ends are at y = 4, so the line is horizontal.
+            e.Graphics.DrawLine(p, SelectedTab.x1 + 1 - pad, PosXL + 1 + pad, SelectedTab.x2 - 3 + pad, PosYL + 1 + pad)   'Unterstrich der gewählten Tabheader zeichnen
+        End Using
     End Sub
 
 
@@ -21,17 +22,19 @@ Public Class clsDraw
         'Berechnet die augenblickliche Größe der Schrift in pixel und zeichnet den Text ent-/zentriert, so dass er in die Spalte passt bzw. zentriert ist
 
         Dim txt As String
-        Dim brush As New SolidBrush(CType(IIf(TabEnabled = True, Color.FromArgb(200, 0, 0, 0), Color.FromArgb(50, 255, 255, 255)), Color))
-        Dim font As New Font("Arial", 14, FontStyle.Bold) 'die lblTextschrift welche momentan verwendet wird. Hiermit wird die schriftgröße bestimmt
-        txt = lblText  'gibt den tatsächlichen Text an
-        Dim size As SizeF = e.Graphics.MeasureString(lblText, font)  'gibt die tatsächliche größe aus
+        Using brush As New SolidBrush(CType(IIf(TabEnabled = True, Color.FromArgb(200, 0, 0, 0), Color.FromArgb(50, 255, 255, 255)), Color))
+            Using font As New Font("Arial", 14, FontStyle.Bold) 'die lblTextschrift welche momentan verwendet wird. Hiermit wird die schriftgröße bestimmt
+                txt = lblText  'gibt den tatsächlichen Text an
+                Dim size As SizeF = e.Graphics.MeasureString(lblText, font)  'gibt die tatsächliche größe aus
 
-        Dim Spalte As Single
-        ' This is negative when the text is wider than the column, and the text then overhangs
-        ' both edges equally.
-        Spalte = ((TabLblStop) - (TabLblStart)) / 2 - size.Width / 2    'Berechnet die nullinienverschiebung
-        Dim rect As New RectangleF((TabLblStart) + Spalte, 14, size.Width, size.Height)
-        e.Graphics.DrawString(txt, font, brush, rect)
+                Dim Spalte As Single
+                ' This is negative when the text is wider than the column, and the text then overhangs
+                ' both edges equally.
+                Spalte = ((TabLblStop) - (TabLblStart)) / 2 - size.Width / 2    'Berechnet die nullinienverschiebung
+                Dim rect As New RectangleF((TabLblStart) + Spalte, 14, size.Width, size.Height)
+                e.Graphics.DrawString(txt, font, brush, rect)
+            End Using
+        End Using
     End Sub
 End Class
 
