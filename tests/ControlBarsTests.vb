@@ -72,6 +72,11 @@ Public Class ControlBarsTests
                  AddHandler bar.HelpClick, Sub(s, e) got.Add("Help")
                  AddHandler bar.CloseClick, Sub(s, e) got.Add("Close")
                  AddHandler bar.LanguageChanged, Sub(l) got.Add(l)
+                 ' As the host does: a button set enabled shows its enabled picture.
+                 bar.SaveEnabled = True : bar.PrintEnabled = True : bar.MeasureEnabled = True
+                 Dim Hosted = {"btn3", "btn4", "btn5"}
+                 Dim Shown = Function(n As String) DirectCast(DirectCast(bar.Controls(n), PictureBox).Image, Bitmap).GetPixel(32, 32)
+                 Dim EnabledLook = Hosted.Select(Shown).ToArray()
                  For Each n In {"btn1", "btn2", "btn3", "btn4", "btn5", "btn6", "btn7", "btnFrench", "btnEnglish"}
                      ClickAt(bar.Controls(n), 10, 10)
                  Next
@@ -82,6 +87,9 @@ Public Class ControlBarsTests
                      ClickAt(bar.Controls(n), 10, 10)
                  Next
                  Assert.Equal({"Close"}, got.ToArray())
+                 For i = 0 To Hosted.Length - 1
+                     Assert.NotEqual(EnabledLook(i), Shown(Hosted(i)))
+                 Next
                  Paint(bar)
              End Sub)
     End Sub

@@ -103,6 +103,7 @@ Partial Class ButtonBar
         'btn5
         '
         Me.btn5.BackColor = System.Drawing.Color.Transparent
+        Me.btn5.Enabled = False
         Me.btn5.Image = Global.ButtonBar.My.Resources.Resources.MeasureDisabled
         Me.btn5.Location = New System.Drawing.Point(296, 4)
         Me.btn5.Margin = New System.Windows.Forms.Padding(4)
@@ -115,6 +116,7 @@ Partial Class ButtonBar
         'btn4
         '
         Me.btn4.BackColor = System.Drawing.Color.Transparent
+        Me.btn4.Enabled = False
         Me.btn4.Image = Global.ButtonBar.My.Resources.Resources.PrintDisabled
         Me.btn4.Location = New System.Drawing.Point(223, 4)
         Me.btn4.Margin = New System.Windows.Forms.Padding(4)
@@ -127,6 +129,7 @@ Partial Class ButtonBar
         'btn3
         '
         Me.btn3.BackColor = System.Drawing.Color.Transparent
+        Me.btn3.Enabled = False
         Me.btn3.Image = Global.ButtonBar.My.Resources.Resources.SaveDisabled
         Me.btn3.Location = New System.Drawing.Point(150, 4)
         Me.btn3.Margin = New System.Windows.Forms.Padding(4)
