@@ -304,7 +304,7 @@ Public Class ClsConvert
             Ttry = (Tmax - Tmin) / 2 + Tmin
             'get f(x)
             Pstry = Ps(Ttry + 273.15)
-            Ftry = f(TC, P, TC + 273.15, Pstry)
+            Ftry = f(Ttry, P, Ttry + 273.15, Pstry)
             If Ftry < 1 Then Ftry = 1
             PW = 0.622107 * Ftry * Pstry / (P - Ftry * Pstry)
             ' WB here holds the humidity ratio that a wet bulb of Ttry implies, using the same
