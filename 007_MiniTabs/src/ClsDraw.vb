@@ -38,9 +38,13 @@ Public Class ClsDraw
         Dim WhitePen As New Pen(Color.FromArgb(50, 250, 250, 250))
         Dim WhiteBrush As New SolidBrush(Color.FromArgb(255, 255, 255, 255))
         If Tabs = 0 Then
-            e.Graphics.DrawImage(My.Resources.MiniTab1, New Point(8, 25))
+            Using img As Image = My.Resources.MiniTab1
+                e.Graphics.DrawImage(img, New Point(8, 25))
+            End Using
         Else
-            e.Graphics.DrawImage(My.Resources.MiniTab2, New Point(8, 25))
+            Using img As Image = My.Resources.MiniTab2
+                e.Graphics.DrawImage(img, New Point(8, 25))
+            End Using
         End If
 
         Dim BlackPen As New Pen(Color.FromArgb(255, 0, 0, 0))
@@ -48,6 +52,13 @@ Public Class ClsDraw
         e.Graphics.DrawString(Str, f, BlackPen.Brush, 35, 27, sf)
         Str = txt(1)
         e.Graphics.DrawString(Str, f, BlackPen.Brush, 142, 27, sf)
+        f.Dispose()
+        sf.Dispose()
+        GrayPen.Dispose()
+        GrayBrush.Dispose()
+        WhitePen.Dispose()
+        WhiteBrush.Dispose()
+        BlackPen.Dispose()
     End Sub
     ''' <summary>
     ''' Tab 0 gets the underline from x 18 to 104, and any other value gets it from 136 to 222.
@@ -60,6 +71,7 @@ Public Class ClsDraw
         Dim sourlignePen As New Pen(Color.FromArgb(150, 200, 50, 50), 3)
         e.Graphics.SmoothingMode = SmoothingMode.HighQuality
         e.Graphics.DrawLine(sourlignePen, x1, y1, x2, y2)
+        sourlignePen.Dispose()
     End Sub
     ''' <summary>
     ''' type 0 shows summer active, with opaque red text and the full summer icon, and winter
@@ -77,16 +89,30 @@ Public Class ClsDraw
             Dim f As New Font("Arial", 15, FontStyle.Bold)
             e.Graphics.DrawString(Txt(0), f, RedBrush, 0, 0)
             e.Graphics.DrawString(Txt(1), f, BlueBrush, W / 2, 0)
-            e.Graphics.DrawImage(My.Resources.Summer, 96, 0, 24, 24)
-            e.Graphics.DrawImage(My.Resources.WinterDis, W - 34, 0, 24, 24)
+            Using img As Image = My.Resources.Summer
+                e.Graphics.DrawImage(img, 96, 0, 24, 24)
+            End Using
+            Using img As Image = My.Resources.WinterDis
+                e.Graphics.DrawImage(img, W - 34, 0, 24, 24)
+            End Using
+            RedBrush.Dispose()
+            BlueBrush.Dispose()
+            f.Dispose()
         Else
             Dim RedBrush As New SolidBrush(Color.FromArgb(40, 195, 18, 0))
             Dim BlueBrush As New SolidBrush(Color.FromArgb(255, 76, 146, 192))
             Dim f As New Font("Arial", 15, FontStyle.Bold)
             e.Graphics.DrawString(Txt(0), f, RedBrush, 0, 0)
             e.Graphics.DrawString(Txt(1), f, BlueBrush, W / 2, 0)
-            e.Graphics.DrawImage(My.Resources.SummerDis, 96, 0, 24, 24)
-            e.Graphics.DrawImage(My.Resources.Winter, W - 34, 0, 24, 24)
+            Using img As Image = My.Resources.SummerDis
+                e.Graphics.DrawImage(img, 96, 0, 24, 24)
+            End Using
+            Using img As Image = My.Resources.Winter
+                e.Graphics.DrawImage(img, W - 34, 0, 24, 24)
+            End Using
+            RedBrush.Dispose()
+            BlueBrush.Dispose()
+            f.Dispose()
         End If
     End Sub
     Public Sub ResizeAndPaint(ByVal e As PaintEventArgs, ByVal Img As Bitmap, ByVal PosX As Integer, ByVal PosY As Integer)
