@@ -107,9 +107,13 @@ Public Class MiniTabsTests
                  Dim mt = Loaded()
                  Dim got As New List(Of String)
                  AddHandler mt.PlateSelChanged, Sub(s, plate) got.Add(plate)
+                 ' ICS1 shows the UL box, and a plate without it hides it again.
+                 mt.cboPlateType.SelectedItem = "ICS1"
+                 Assert.True(mt.PL_UL.Visible)
                  ' IPE6-IP and SAM are not listed by default, so IPE6-PM is the seventh entry.
                  mt.cboPlateType.SelectedItem = "IPE6-PM"
-                 Assert.Equal({"IPE6-PM"}, got.ToArray())
+                 Assert.False(mt.PL_UL.Visible)
+                 Assert.Equal({"ICS1", "IPE6-PM"}, got.ToArray())
                  Assert.Equal("Commercial Enthalpy core IPE6-PM", Ctl(mt, "txtPlateDescription").Text)
                  mt.FindForm().Dispose()
              End Sub)

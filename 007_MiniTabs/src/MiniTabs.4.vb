@@ -20,12 +20,13 @@ Partial Public Class MiniTabs
                 "Commercial Hybride core SAM", "Commercial Enthalpy core IPE6-PM")
 
             Select Case cboPlateType.SelectedItem
-                ' PL_UL is only set in these two cases. Any other plate leaves its visibility as
-                ' it was.
+                ' PL_UL is only shown in these two cases. Any other plate hides it.
                 Case "PHE500 & PHE500UL"
                     PL_UL.Visible = (cboPlateType.SelectedItem = "PHE500 & PHE500UL")
                 Case "ICS1"
                     PL_UL.Visible = (cboPlateType.SelectedItem = "ICS1")
+                Case Else
+                    PL_UL.Visible = False
             End Select
 
             PLCoating.Visible = cboPlateType.SelectedItem = "Milazo" Or cboPlateType.SelectedItem = "Milazo F"
