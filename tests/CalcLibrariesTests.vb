@@ -116,6 +116,15 @@ Public Class CalcLibrariesTests
         p.Calculs()
         Assert.True(p.Err)
         Assert.Equal("Minimum number of rows is 5", p.ErrMsg)
+
+        ' Heating the supply air loads each tube as much as cooling it.
+        Dim w = SummerPipe()
+        w.T1C = -40 : w.RH1 = 20 : w.T3C = 40 : w.RH3 = 20
+        w.cfms = 15000 : w.cfme = 15000
+        w.TubeFace = 8 : w.length = 6096 : w.Row = 5
+        w.Calculs()
+        Assert.True(w.Err)
+        Assert.StartsWith("Number of tubes too small", w.ErrMsg)
     End Sub
 
     <Fact>

@@ -704,6 +704,10 @@ Public Class ClsHeatPipe
 
         'Indice selon le nombre d'ailettes par pouce
         Ip = Switch(fpi = 5, 0, fpi = 7, 1, fpi = 9, 2, fpi = 11, 3)
+        If fpi <> 5 And fpi <> 7 And fpi <> 9 And fpi <> 11 Then
+            varErrMsg = "Fin density must be 5, 7, 9 or 11 fpi."
+            varErr = True
+        End If
 
         ' Each failed check overwrites ErrMsg, so only the last message is kept. Err stays True
         ' once set.
@@ -769,6 +773,12 @@ Public Class ClsHeatPipe
                 varErrMsg = "Minimum number of rows is 5"
                 varErr = True
             End If
+        End If
+
+        If CInt(varRow) > 8 Then
+            varErrMsg = "Maximum number of rows is 8"
+            varErr = True
+            Exit Sub
         End If
 
         ' From here until the end of Calculs, RH1 to RH4 are fractions 0..1. The psychrometric
@@ -1019,7 +1029,7 @@ Public Class ClsHeatPipe
         qC3 = qC0
 
         ' Load per tube is total duty / (rows * tubes), with a 10 000 Btu/h limit.
-        qSImp = qC0 / (varRow * varTubeFace)
+        qSImp = Abs(qC0) / (varRow * varTubeFace)
         If qSImp > 10000 Then
             varErrMsg = "Number of tubes too small "
             varErrMsg += vbNewLine & " Nominal load capacity = " & Format(Int(qSImp), "") & " btu/h."
@@ -1075,6 +1085,10 @@ Public Class ClsHeatPipe
         If APDs > 500 Or APDe > 500 Then
             varErrMsg = "Air pressure drop should not" & vbNewLine & "be higher than 500 Pa (2.0 inwg)."
             varErr = True
+            varRH1 = varRH1 * 100
+            varRH3 = varRH3 * 100
+            varlengths = varlengths * 25.4
+            varlengthe = varlengthe * 25.4
             Exit Sub
         End If
 
