@@ -260,7 +260,7 @@ Public Class ClsDraw
         e.DrawString(ImgTitle, TitleFont, TitleFontColor2, rect3)
         e.DrawString(ImgTitle2, TitleFont, TitleFontColor2, rect4)
 
-        MainForm.ResumeLayout()
+        MainForm.Tab1Background.ResumeLayout()
     End Sub
 
     ''' <summary>
@@ -285,7 +285,7 @@ Public Class ClsDraw
         e.DrawImage(Img, 290, 145, Img.Width, Img.Height)
         DrawTitle(e)
 
-        MainForm.ResumeLayout()
+        MainForm.Tab1Background.ResumeLayout()
     End Sub
 
     Public Sub DrawRefresh(ByVal e As System.Drawing.Graphics, _
@@ -312,7 +312,7 @@ Public Class ClsDraw
         Dim rect2 As New RectangleF(y2, rect5, 580, 400)
         e.DrawString(txt1, TitleFont, TitleFontColor, rect)
         e.DrawString(txt2, TitleFont, TitleFontColor, rect2)
-        MainForm.ResumeLayout()
+        MainForm.Tab1Background.ResumeLayout()
 
     End Sub
 
@@ -366,6 +366,7 @@ Public Class ClsDraw
         e.DrawString(imgLocation, TitleFont, TitleFontColor, rect)
 
         DrawTitle(e)
+        e.Dispose()
     End Sub
 
     Private Sub DrawTitleDetails(ByVal e As System.Drawing.Graphics)
@@ -457,8 +458,9 @@ Public Class ClsDraw
 
     Private Sub DrawDefrost(ByVal g As Graphics, ByVal txt As String)
 
-        Dim Img As New Bitmap(My.Resources.Defrost)
-        g.DrawImage(Img, 280, 400, Img.Width, Img.Height)
+        Using Res As Bitmap = My.Resources.Defrost, Img As New Bitmap(Res)
+            g.DrawImage(Img, 280, 400, Img.Width, Img.Height)
+        End Using
 
         'Defrost Variables
         Dim Height As Single = MainForm.Tab1Background.Height
@@ -500,6 +502,7 @@ Public Class ClsDraw
         DrawFooterDetails(e)
 
         e.DrawImage(PicImg, posx, posy + 10, PicImg.Width, PicImg.Height)
+        PicImg.Dispose()
 
         ' Logos are drawn at 80 percent size from the right. When the AHRI logo is drawn, the UL
         ' logo moves 60 pixels left to sit beside it.
@@ -548,7 +551,9 @@ Public Class ClsDraw
     End Sub
 
     Public Sub ClearHX1()
-        MainForm.Tab1Background.CreateGraphics.Clear(MainForm.Tab1Background.BackColor)
+        Using g As Graphics = MainForm.Tab1Background.CreateGraphics
+            g.Clear(MainForm.Tab1Background.BackColor)
+        End Using
     End Sub
 
     Public Sub DrawBtnLabelInactive(ByVal e As Graphics, ByVal lblText As String, ByVal col As Color)
