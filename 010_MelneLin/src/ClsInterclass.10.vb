@@ -154,7 +154,7 @@ Partial Public Class clsInterClass
             FillTitleDetails()
             FillFooterHeader(ClsOut, ClsIn)
 
-            If ClsIn IsNot Nothing And ClsIn IsNot Nothing Then
+            If ClsOut IsNot Nothing And ClsIn IsNot Nothing Then
                 FillFooterDetails(ClsOut, ClsIn)
             End If
         Catch ex As Exception
