@@ -132,7 +132,7 @@ Partial Public Class MainForm
                                 Case 6.3
                                     Product = "L"
                                 Case 7.19
-                                    Product = "R"
+                                    Product = "W"
                             End Select
                     End Select
                     ' Side and height are passed to PlateSections in inches rounded to 3 decimals,
