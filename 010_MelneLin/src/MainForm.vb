@@ -61,7 +61,8 @@ Partial Public Class MainForm
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' CloseClick either ends the process itself (Yes/No, or nothing to save) or sets
-        ' VarCancelClosing. Only the Cancel answer returns here and keeps the form open.
+        ' VarCancelClosing. Only a Cancel answer, to the prompt or to the save dialog, returns
+        ' here and keeps the form open.
         ButtonBar1_CloseClick(sender, e)
         e.Cancel = VarCancelClosing
 
@@ -414,8 +415,8 @@ Partial Public Class MainForm
 
             If Rep = MsgBoxResult.Yes Then
 
-                ' The file is written only on OK. Cancelling the save dialog still closes the
-                ' application without saving.
+                ' The file is written only on OK. Cancelling the save dialog keeps the
+                ' application open.
                 Me.SaveFileDialog1.Filter = "Brivanix 2009 project files (*.wpf)|*.wpf|All files (*.*)|*.*"
                 Me.SaveFileDialog1.DefaultExt = "wpf"
                 ' The index is one-based, so 2 preselects "All files".
@@ -439,6 +440,9 @@ Partial Public Class MainForm
                     My.Settings.Save()
 
                     Me.ProjectModified = False
+                Else
+                    VarCancelClosing = True
+                    Exit Sub
                 End If
 
                 VarCancelClosing = False
