@@ -239,6 +239,7 @@ Public Class clsConvertion
         Dim RH As Double
         'First derminine W from wet bulb
         W = WTWET(TempF, WB, Patm)
+        If W = 9999 Then Return 9999
         'Secondly determine Humid Weight based on W
         PW = W * Patm / (0.62198 + W)
         'Calculate the Saturation pressure Ts: Temperature Saturation
