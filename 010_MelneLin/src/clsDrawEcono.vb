@@ -79,6 +79,7 @@ Public Class ClsDrawEcono
         g.FillPath(b, gp)
         'dispose of the objects
         gp.Dispose()
+        b.Dispose()
     End Sub
 
     Private Sub DrawRectangle(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal posx As Integer) 'Drawing Arrow (Box from two to supply and exhaust drawing (left to right))
@@ -178,7 +179,8 @@ Public Class ClsDrawEcono
             ' Costs are read with no IsNumeric guard. A value that fails conversion to Single
             ' throws, and the Catch then skips the whole dollar grid.
             EconoDetailsDollars(0, 0).Value = clsEcono.SECostCoolWR
-            ' The unit is appended with no space, so a value of 12 renders as "12.00 $".
+            ' The unit ends the number format, so a value of 12 renders as "12.00 $" and 12.5 as
+            ' "12.50 $".
             EconoDetailsDollars(0, 0).Unit = ".00 $"
             EconoDetailsDollars(0, 1).Value = clsEcono.LECostCoolWR
             EconoDetailsDollars(0, 1).Unit = ".00 $"
@@ -204,10 +206,14 @@ Public Class ClsDrawEcono
                     ' This is the same layout as the energy grid, moved 220 px down. That matches
                     ' the dollar box at y 360 against the energy box at y 140.
                     rect = New System.Drawing.RectangleF(405 + (x * 140), 200 + (30 * y) + 220, 135, 25)
-                    e.Graphics.DrawString(String.Format("{0}{1}", EconoDetailsDollars(x, y).Value, EconoDetailsDollars(x, y).Unit), RegFont, myBrush, rect, b)
+                    e.Graphics.DrawString(EconoDetailsDollars(x, y).Value.ToString("0" & EconoDetailsDollars(x, y).Unit), RegFont, myBrush, rect, b)
                 Next
             Next
 
+            BoldFont.Dispose()
+            RegFont.Dispose()
+            b.Dispose()
+            myBrush.Dispose()
         Catch
         End Try
     End Sub
@@ -333,6 +339,8 @@ Public Class ClsDrawEcono
 
             Dim rect = New RectangleF(cls.TabTitles(i).X, cls.TabTitles(i).Y, width, height)
             e.Graphics.DrawString(text, titleFont, b, rect)
+            titleFont.Dispose()
+            b.Dispose()
         Next
     End Sub
 #End Region
