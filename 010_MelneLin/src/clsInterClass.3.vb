@@ -9,8 +9,8 @@ Partial Public Class clsInterClass
 
     ''' <summary>
     ''' Runs the summer calculation, then the winter one for straight coils only, from the form's
-    ''' entries. Each season sits in its own Try with an empty Catch, so an exception in summer is
-    ''' dropped and winter still runs.
+    ''' entries. Each season sits in its own Try, whose Catch sets that season's error flag and
+    ''' message, so an exception in summer is reported and winter still runs.
     ''' </summary>
     Public Function CalculPipes(Ushaped As Boolean) As Boolean
 
@@ -123,7 +123,9 @@ Partial Public Class clsInterClass
 
 
             End With
-        Catch
+        Catch ex As Exception
+            frm.ErrorPresentS = True
+            frm.ErrorPresentMsgS = ex.Message
         End Try
 
 
@@ -211,7 +213,9 @@ Partial Public Class clsInterClass
             If Not ClsPipeSUMMER.Err Then
                 Call ChangeSeason(SelectedType.Pipe, False)
             End If
-        Catch
+        Catch ex As Exception
+            frm.ErrorPresentW = True
+            frm.ErrorPresentMsgW = ex.Message
         End Try
     End Function
 
