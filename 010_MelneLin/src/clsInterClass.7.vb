@@ -16,10 +16,11 @@ Partial Public Class clsInterClass
         ' ones at TitleY + 130 (260).
         Dim TitleY As Integer = 130
         ' The bitmap is used only for its width, which centres the captions on the wheel.
-        Dim WheelSample As New Bitmap(My.Resources.Wheel), IntIndex As Integer = frm.ProductTypeHX1.SelectedIndex
+        Dim WheelSample As Bitmap = My.Resources.Wheel, IntIndex As Integer = frm.ProductTypeHX1.SelectedIndex
 
         ':: Center the T1/T4
         Dim WheelX As Integer = (frm.Tab1Background.Width / 2) - (WheelSample.Width / 2) + 115
+        WheelSample.Dispose()
 
         ' WheelX is an Integer, so the value built with / is rounded on assignment, halves going
         ' to even. A background 801 wide and a wheel 200 wide give 400.5 - 100 + 115 = 415.5,
@@ -543,10 +544,9 @@ Partial Public Class clsInterClass
             .TabTitles(5).FontSize = 10
             .TabTitles(5).FontStyle = FontStyle.Bold
 
-            ' Only the exact string "EN-US" picks the English text. Every other value, including
-            ' "en-US", gives the French one, because here Langue is compared without the ToUpper
-            ' used for the captions above.
-            .TabTitles(7).Name = String.Format(IIf(frm.Langue = "EN-US", "Generated with V{0}", "Généré avec la V{0}"), FileSoftVersion)
+            ' Only "EN-US", in any letter case, picks the English text. Every other value gives
+            ' the French one. Langue is upper-cased here, as for the captions above.
+            .TabTitles(7).Name = String.Format(IIf(frm.Langue.ToUpper() = "EN-US", "Generated with V{0}", "Généré avec la V{0}"), FileSoftVersion)
             .TabTitles(7).X = 680
             .TabTitles(7).Y = 24
             .TabTitles(7).Color = Color.FromArgb(150, 25, 25, 25)
