@@ -63,7 +63,9 @@ Public Class frmDimensions
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(200, Color.Black), 2), 3, 3, Me.Width - 13, Me.Height - 75)
+        Using borderPen As New Pen(Color.FromArgb(200, Color.Black), 2)
+            e.Graphics.DrawRectangle(borderPen, 3, 3, Me.Width - 13, Me.Height - 75)
+        End Using
 
         Dim fBold As FontStyle
         fBold = FontStyle.Bold Or FontStyle.Underline
@@ -71,16 +73,22 @@ Public Class frmDimensions
 
         ' The height of one Consolas 12 line sets the row pitch: with a 19-pixel line, rows land
         ' at y 55, 74 and 93.
-        sSize = e.Graphics.MeasureString("XXX", New Font("Consolas", 12, FontStyle.Regular))
+        Using measureFont As New Font("Consolas", 12, FontStyle.Regular)
+            sSize = e.Graphics.MeasureString("XXX", measureFont)
+        End Using
 
-        e.Graphics.DrawString(Me.Dimensions.Type, New Font("Consolas", 14, fBold), New SolidBrush(Color.FromArgb(200, Color.Black)), 15, 20)
+        Using titleFont As New Font("Consolas", 14, fBold), titleBrush As New SolidBrush(Color.FromArgb(200, Color.Black))
+            e.Graphics.DrawString(Me.Dimensions.Type, titleFont, titleBrush, 15, 20)
+        End Using
 
 
         Dim i As Integer = 0
-        For Each dimension In Me.Dimensions.Dimensions
-            e.Graphics.DrawString(dimension, New Font("Consolas", 12, FontStyle.Regular), New SolidBrush(Color.FromArgb(200, Color.Black)), 15, 50 + i * sSize.Height + 5)
-            i += 1
-        Next
+        Using rowFont As New Font("Consolas", 12, FontStyle.Regular), rowBrush As New SolidBrush(Color.FromArgb(200, Color.Black))
+            For Each dimension In Me.Dimensions.Dimensions
+                e.Graphics.DrawString(dimension, rowFont, rowBrush, 15, 50 + i * sSize.Height + 5)
+                i += 1
+            Next
+        End Using
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
