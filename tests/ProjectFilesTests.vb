@@ -57,14 +57,14 @@ Public Class ProjectFilesTests
                  Call New MelneLin.ClsXML().SaveFile(Kept)
 
                  ' New asks; Yes proposes the project's name in the last folder, and a cancelled
-                 ' save still clears the project.
+                 ' save keeps the project.
                  F.txtProject.Text = "Draft"
                  AnswerNext(MsgBoxResult.Yes)
                  Press(F, "btn1")
                  Assert.Equal(Prompt, Assert.Single(MessagesShown))
                  Assert.Equal(IO.Path.Combine(Scratch, "Draft.wpf"), F.SaveFileDialog1.FileName)
-                 Assert.Equal(0, F.ProductTypeHX1.SelectedIndex)
-                 Assert.Equal("", F.txtProject.Text)
+                 Assert.Equal(3, F.ProductTypeHX1.SelectedIndex)
+                 Assert.Equal("Draft", F.txtProject.Text)
 
                  ' Open asks; No discards the change and loads the chosen file.
                  F.txtProject.Text = "Draft"
@@ -75,21 +75,24 @@ Public Class ProjectFilesTests
                  Assert.Equal("Kept", F.txtProject.Text)
                  Assert.True(F.ButtonBar1.PrintEnabled)
 
-                 ' Changed after opening, Yes proposes the opened file itself.
+                 ' Changed after opening, Yes proposes the opened file itself, and a cancelled
+                 ' save keeps the change.
                  F.txtProject.Text = "Changed"
                  AnswerNext(MsgBoxResult.Yes)
                  Press(F, "btn2")
                  Assert.Equal(Kept, F.SaveFileDialog1.FileName)
+                 Assert.Equal("Changed", F.txtProject.Text)
 
-                 ' Close asks; Cancel keeps the window.
-                 F.txtProject.Text = "Changed"
+                 ' Close asks; Cancel, or Yes and a cancelled save, keeps the window.
                  Assert.True(F.ButtonBar1.SaveEnabled)
-                 AnswerNext(MsgBoxResult.Cancel)
-                 F.Close()
-                 Application.DoEvents()
-                 Assert.Equal(Prompt, Assert.Single(MessagesShown))
-                 Assert.False(F.IsDisposed)
-                 Assert.True(F.Visible)
+                 For Each Answer In {MsgBoxResult.Cancel, MsgBoxResult.Yes}
+                     AnswerNext(Answer)
+                     F.Close()
+                     Application.DoEvents()
+                     Assert.Equal(Prompt, Assert.Single(MessagesShown))
+                     Assert.False(F.IsDisposed)
+                     Assert.True(F.Visible)
+                 Next
              End Sub)
     End Sub
 

@@ -41,8 +41,8 @@ Partial Public Class MainForm
         ' The minor version is padded to two digits, so version 1.5 shows as "V1.05".
         frm.Text = String.Format("MelneLin - V{0}.{1:00} - [{2}]", My.Application.Info.Version.Major, My.Application.Info.Version.Minor, "NEW FILE")
         FileSoftVersion = My.Application.Info.Version.ToString
-        ' The save prompt only appears for unsaved changes. Answering No or cancelling the dialog
-        ' discards them.
+        ' The save prompt only appears for unsaved changes. Answering No discards them; cancelling
+        ' the save dialog keeps the project.
         If ProjectModified Then
             If MsgBox(clsL.ReadValue(Langue.ToUpper(), 25) & vbNewLine & clsL.ReadValue(Langue.ToUpper(), 26), MsgBoxStyle.YesNo, clsL.ReadValue(Langue.ToUpper(), 27)) = MsgBoxResult.Yes Then
 
@@ -64,10 +64,12 @@ Partial Public Class MainForm
 
                     ButtonBar1.SaveEnabled = False
                     btnQuoteHx1.Enabled = False
+                Else
+                    Exit Sub
                 End If
             End If
         End If
-        ' The project is reset whether or not it was saved.
+        ' The project is reset whether it was saved or discarded.
         LastFileName = ""
         ProjectModified = False
         ClearDisplay(0)
@@ -141,6 +143,8 @@ Partial Public Class MainForm
                     LastFileName = SaveFileDialog1.FileName
                     My.Settings.Save()
 
+                Else
+                    Exit Sub
                 End If
             End If
         End If
