@@ -186,7 +186,7 @@ Friend Module Program
     ''' search ends with an X error when a window goes while it looks, so find looks again.
     ''' </summary>
     Function RunProgram(Home As String, Script As String, ParamArray Args() As String) As String
-        Dim Exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "010_MelneLin", "src", "bin", "Debug", "net48", "MelneLin.exe"))
+        Dim Exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "MelneLin", "src", "bin", "Debug", "net48", "MelneLin.exe"))
         Dim Press As String = "find() { W=; until [ -n ""$W"" ]; do W=$(xdotool search --sync --onlyvisible --name ""^$1$"" 2>/dev/null | sort -n | tail -1); done; }; " &
             "press() { find ""$1""; sleep 1; xdotool mousemove --window $W 3 3 click 1; }; "
         ' Ended after 4 minutes, with all it started, if a window it waits for never shows.
