@@ -2,7 +2,7 @@ Imports Xunit
 
 Public Class MilazoTests
 
-    ' Set up as 010 sets up the Milazo plate (clsInterClass.5.vb:142-197).
+    ' Set up as the program sets up the Milazo plate (clsInterClass.CalculPlate.vb).
     Private Function RunMilazo(Elevation As Double, sides As Double, spacing As Double) As prjClsMilazo.ClsMilazo_heatex
         Dim m As New prjClsMilazo.ClsMilazo_heatex
         With m

@@ -1,5 +1,5 @@
 ''' <summary>
-''' prjClsPlate.ClsPlate set up as 010 sets it (clsInterClass.5.vb:58-120, 202-255), with the
+''' prjClsPlate.ClsPlate set up as the program sets it (clsInterClass.CalculPlate.vb), with the
 ''' selection tab's default summer and winter air; sizes in inches, passed in mm.
 ''' </summary>
 Public Class PlateTests

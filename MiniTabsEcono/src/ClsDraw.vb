@@ -1,7 +1,7 @@
 Option Explicit On
 
 ''' <summary>
-''' Paints the two mini tabs of MiniTabsPlain as 007's ClsDraw paints those of MiniTabs, with this
+''' Paints the two mini tabs of MiniTabsPlain as MiniTabs' ClsDraw paints those of MiniTabs, with this
 ''' assembly's MiniTab1/MiniTab2 art. MiniTabsPlain has no season header, so the strip sits at the
 ''' top of the control (y = 0) instead of y = 25.
 ''' </summary>

@@ -81,7 +81,7 @@ Public Class ClsPlate
 
     ''' <summary>
     ''' Build of the selected type, set by InitType. Side and spacing lists are the sizes the
-    ''' selection tab offers for the type, in inches (007 MiniTabs.5.vb).
+    ''' selection tab offers for the type, in inches (MiniTabs.DefaultValues.vb).
     ''' </summary>
     Private TypeName As String
     Private TypeOffered As Boolean
@@ -507,7 +507,7 @@ Public Class ClsPlate
     ''' have membrane plates that pass water vapour; the SAM hybrid passes less. ICCO1 is the only
     ''' counterflow core and comes in one size, 12 in: its spacing box holds that 12 in, so its
     ''' plate gap is its own (0.09 in). A SAM side reads "2" and the core side (224 is two cores of
-    ''' 24 in side by side); the report gives the side of one core (MainForm.3.vb:344-352), so
+    ''' 24 in side by side); the report gives the side of one core (MainForm.ReportParams.vb), so
     ''' both forms are taken. Types 3 and 7 (Milazo) are calculated by prjClsMilazo.
     ''' </summary>
     Private Sub InitType()
