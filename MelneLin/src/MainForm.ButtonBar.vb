@@ -24,7 +24,7 @@ Partial Public Class MainForm
             ' The flag is True only when the first product type is selected and the plate type
             ' combo shows that specific plate.
             ClsCalculs.ChangeSeason(ProductTypeHX1.SelectedIndex, IIf((ProductTypeHX1.SelectedIndex + 1 = 1) And (MiniTabs1.cboPlateType.SelectedItem = "Milazo"), True, False))
-            If ProductTypeHX1.SelectedIndex = 2 Then
+            If ProductTypeHX1.SelectedIndex = clsInterClass.SelectedType.Wheel Then
                 ClsCalculs.ChangeSeason(ProductTypeHX1.SelectedIndex, IIf((ProductTypeHX1.SelectedIndex + 1 = 1) And (MiniTabs1.cboPlateType.SelectedItem = "Milazo"), True, False))
             End If
             ' Both tab backgrounds are redrawn so they show values in the new unit system.
@@ -44,7 +44,7 @@ Partial Public Class MainForm
         ' The save prompt only appears for unsaved changes. Answering No discards them; cancelling
         ' the save dialog keeps the project.
         If ProjectModified Then
-            If MsgBox(clsL.ReadValue(Langue.ToUpper(), 25) & vbNewLine & clsL.ReadValue(Langue.ToUpper(), 26), MsgBoxStyle.YesNo, clsL.ReadValue(Langue.ToUpper(), 27)) = MsgBoxResult.Yes Then
+            If MsgBox(clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgFileChangedSave) & vbNewLine & clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgSaveRequest), MsgBoxStyle.YesNo, clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgPleaseConfirm)) = MsgBoxResult.Yes Then
 
                 SaveFileDialog1.Filter = "Winnergy 2009 project files (*.wpf)|*.wpf|All files (*.*)|*.*"
                 ' FilterIndex 2 preselects "All files" in the dialog.
@@ -126,7 +126,7 @@ Partial Public Class MainForm
         Dim ClsSauvegarder As New clsSaveLoad
 
         If ProjectModified Then
-            If MsgBox(clsL.ReadValue(Langue.ToUpper(), 25) & vbNewLine & clsL.ReadValue(Langue.ToUpper(), 26), MsgBoxStyle.YesNo, clsL.ReadValue(Langue.ToUpper(), 27)) = MsgBoxResult.Yes Then
+            If MsgBox(clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgFileChangedSave) & vbNewLine & clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgSaveRequest), MsgBoxStyle.YesNo, clsL.ReadValue(Langue.ToUpper(), clsLanguages.TextId.MsgPleaseConfirm)) = MsgBoxResult.Yes Then
 
                 SaveFileDialog1.Filter = "Winnergy 2009 project files (*.wpf)|*.wpf|All files (*.*)|*.*"
                 SaveFileDialog1.FilterIndex = 2
