@@ -40,6 +40,15 @@ Public Class MilazoTests
         Assert.InRange(m.T4C, m.T1C, m.T3C)
         Assert.True(m.APDs > 0 And m.APDe > 0)
         Assert.True(m.Price > 0 And m.Weight > 0)
+
+        ' A culture that writes decimals with a comma finds the same model.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Try
+            Assert.Equal(m.Model, RunMilazo(0, 750, 6).Model)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
     <Fact>
@@ -47,6 +56,14 @@ Public Class MilazoTests
         Dim m = RunMilazo(0, 750, 3)
         Assert.True(m.Err)
         Assert.Equal("This Model is not available", m.ErrMsg)
+
+        ' An imposed letter that the list does not hold for the size is not replaced by another.
+        Dim Imposed = RunMilazo(0, 750, 6)
+        Imposed.Imposed_Serie_Letter = True
+        Imposed.Imposed_Serie = "H"
+        Imposed.Imposed_Letter = "C"
+        Imposed.Calculs()
+        Assert.True(Imposed.Err)
     End Sub
 
     <Fact>

@@ -935,9 +935,8 @@ Public Class ClsMilazo_heatex
 
         ' D4 zero-pads to four digits; sides of 10000 or more produce five digits.
         Dim Square_String As String = Square.ToString("D4")
-        ' Uses the current culture's decimal separator, which has to match the separator in the
-        ' list entries.
-        Dim spacing_String As String = spacing.ToString("0.0")
+        ' Written with a point, as in the list entries, whatever the current culture.
+        Dim spacing_String As String = spacing.ToString("0.0", Globalization.CultureInfo.InvariantCulture)
 
         Dim Allowed_series = New List(Of String) From {
             "C",
@@ -949,11 +948,12 @@ Public Class ClsMilazo_heatex
             "H"
         }
 
-        ' With an imposed series only the letters C, A and E are tried, in that order. Otherwise
-        ' each letter is tried with H2 before H, so H2 wins when both exist.
+        ' With an imposed series only the imposed letter is tried, or without one the letters C,
+        ' A and E, in that order. Otherwise each letter is tried with H2 before H, so H2 wins
+        ' when both exist.
         If Imposed_Serie_Letter = True Then
 
-            For Each ser In Allowed_series
+            For Each ser In If(String.IsNullOrEmpty(Imposed_Letter), Allowed_series, New List(Of String) From {Imposed_Letter})
 
                 Heatex_model = Imposed_Serie + Square_String + "/" + spacing_String + "/" + ser
 
