@@ -69,6 +69,13 @@ Public Class MiniTabsTests
                  ' The rewritten texts are not reported as changes made by the user.
                  Assert.Equal(0, reported)
 
+                 ' The other separator typed at the end becomes the local one, and the caret stays after it.
+                 mt.genOAAirFlowS.Text = "12"
+                 mt.genOAAirFlowS.SelectionStart = 2
+                 mt.genOAAirFlowS.SelectedText = IIf(mt.DecimalSeparator = ".", ",", ".")
+                 Assert.Equal("12" & mt.DecimalSeparator, mt.genOAAirFlowS.Text)
+                 Assert.Equal(3, mt.genOAAirFlowS.SelectionStart)
+
                  ' Heat pipe symmetric lengths follow the fin length unit, and a plain refill leaves them.
                  mt.ProductType = Tabs.ProdType.Heatpipe
                  mt.HPSym.Checked = False

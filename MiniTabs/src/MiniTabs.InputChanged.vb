@@ -50,8 +50,8 @@ Partial Public Class MiniTabs
             Dim start As Integer = sender.SelectionStart
             sender.text = If(Replace(sender.text, IIf(DecimalSeparator = ".", ",", "."), DecimalSeparator), "")
 
-            ' The caret is restored only when it still falls inside the new text.
-            If sender.text.length > start Then
+            ' The caret is restored only when it still falls inside or at the end of the new text.
+            If sender.text.length >= start Then
                 sender.SelectionStart = start
             End If
         End If
