@@ -71,6 +71,10 @@ Public Class DefrostEconomyTests
                  ' The sheet shows the leaving exhaust of the defrost wheel.
                  Assert.Equal(Math.Round(D.T4C, 1), CDbl(F.Cls.DetailsT3(2).Value))
                  Dim AtSetPoint As Bitmap = DrawnImage(F.Tab4Background)
+                 ' A set point that the exhaust stays above even at full speed leaves the full 18 rpm.
+                 F.MiniTabsPlain2.Def_T4.Text = "2"
+                 CallMember(F, "btnRefreshFrost_MouseUp", F.btnRefreshFrost, Click)
+                 Assert.Equal(18.0, F.ClsCalculs.ClsWhWINTER_Defrost.RPM)
 
                  F.MiniTabsPlain2.Chk_RPM.Checked = True
                  F.MiniTabsPlain2.Def_RPM.Text = "3"

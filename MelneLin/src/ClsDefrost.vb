@@ -48,8 +48,9 @@ Public Class ClsDefrost
                     .RPM = Math.Min(-Math.Log(1 - .SEffecVFD / 72) * 0.9, -Math.Log(1 - .SEffecVFD / 78) * 1.4)
                 Else ' when (.SEffecVFD / 72) >= 1 where "Log" cannot calculated
                     ' From 72 upward the 72 curve would take the log of zero or a negative number,
-                    ' so only the 78 curve is used.
-                    .RPM = -Math.Log(1 - .SEffecVFD / 78) * 1.4  'SEffec > 72
+                    ' so only the 78 curve is used. From 78 upward no speed holds the set point
+                    ' back, so the wheel turns at the full 18 rpm.
+                    .RPM = IIf(.SEffecVFD < 78, -Math.Log(1 - .SEffecVFD / 78) * 1.4, 18)  'SEffec > 72
                 End If
             End If
             .PurgeAngle = frm.MiniTabs1.WhPurgeAngle.SelectedItem
