@@ -329,7 +329,7 @@ Partial Public Class MainForm
                 Diagonal = (dSS ^ 2 * 2) ^ 0.5
             Case "IPE6", "IPE6-IP", "IPE6-PM", "SAM"
                 If dSS = 23.62 Or dSS = 27.56 Or dSS = 33.46 Or dSS = 39.37 Or dSS = 47.244 Or dSS = 55.12 Or dSS = 66.93 Or dSS = 66.929 Or dSS = 78.74 Or dSS = 54 Then
-                    Diagonal = Switch(dSS = 23.62, 32.36, dSS = 27.56, 37.93, dSS = 33.46, 46.28, dSS = 39.37, 54.63, dSS = 47.244, 65.76, dSS = 55.12, 76.9, dSS = 66.93, 93.6, dSS = 78.74, 110.3)
+                    Diagonal = Switch(dSS = 23.62, 32.36, dSS = 27.56, 37.93, dSS = 33.46, 46.28, dSS = 39.37, 54.63, dSS = 47.244, 65.76, dSS = 55.12, 76.9, dSS = 66.93, 93.6, dSS = 66.929, 93.6, dSS = 78.74, 110.3)
                     If PlateType = "SAM" Then
                         Diagonal = Switch(dSS = 23.62, 66.03, dSS = 27.56, 77.17, dSS = 33.46, 93.86, dSS = 39.37, 110.57)
                         ' A 0 means SS matched none of the four SAM sizes, so the lookup is
