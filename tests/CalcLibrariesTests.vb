@@ -47,6 +47,16 @@ Public Class CalcLibrariesTests
         Assert.False(s.Err, s.ErrMsg)
         Assert.Equal("I4-S-62-09", s.Model)
         Assert.Equal(0.0, s.LEffec)
+
+        ' A passive wheel turning slowly in a large flow removes no more water per half turn than
+        ' the wheel holds.
+        Dim p As New prjClsWheels.ClsWheel
+        With p
+            .FlagStd = True : .T1C = 30 : .RH1 = 70 : .T3C = 40 : .RH3 = 20 : .cfms = 20000 : .cfme = 20000
+            .Corrugation = 1 : .D = 1574.8 : .RPM = 0.05 : .Passive = True : .CheckBoxRPM = True
+            .Calculs()
+        End With
+        Assert.Equal(2.83, Math.Round(p.LEffec, 2))
     End Sub
 
     <Fact>
@@ -135,6 +145,28 @@ Public Class CalcLibrariesTests
         Assert.Equal(8668.4, Math.Round(c.subPrixMilazo(1829, 2.95, 850, False, False, False, False, False, False, False, "SV-85/D-182.9", False, False, VeriCode), 2))
         Assert.Equal(34278.79, Math.Round(c.subPrixThermo(96, 18, 7, 91.99, 75, 11, False, False, False, False, False, False, 0, False, VeriCode), 2))
         Assert.Equal(4905.73, Math.Round(c.subPrixIPE6(1219.2, 2.54, 609.6, 609.6, False, VeriCode), 2))
+
+        ' A coated U-shaped coil of 24 tubes per pipe costs more than one of 23 and less than one of 25.
+        Dim UShaped = Function(TubeFace As Integer) c.subPrixThermo(96, TubeFace, 2, 91.99, 75, 11, True, False, False, False, False, True, 12, False, VeriCode)
+        Assert.InRange(UShaped(24), UShaped(23), UShaped(25))
+    End Sub
+
+    <Fact>
+    Public Sub HeatPipeCostBreakdown()
+        Dim c As New PrjClsPrice.ClsPrice
+        c.ExchangeRate = 1
+        Dim Breakdown As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Brivanix Pro", "thermo_cost_breakdown.csv")
+        ' The big heresite table prices the coating of a coil shorter than 180 in as 180 in.
+        Dim Coating = Function(Length As Double)
+                          c.subPrixThermo(Length, 28, 8, 91.99, 75, 11, True, False, False, False, False, False, 0, False, VeriCode)
+                          Return IO.File.ReadAllLines(Breakdown).Single(Function(Line) Line.StartsWith("Coating,"))
+                      End Function
+        Assert.Equal(Coating(178), Coating(150))
+
+        ' A breakdown that cannot be written leaves the price.
+        Using Held As New IO.FileStream(Breakdown, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Assert.Equal(34278.79, Math.Round(c.subPrixThermo(96, 18, 7, 91.99, 75, 11, False, False, False, False, False, False, 0, False, VeriCode), 2))
+        End Using
     End Sub
 
     <Fact>
@@ -157,6 +189,8 @@ Public Class CalcLibrariesTests
         Assert.Equal(999999.0, c.subPrixThermo(96, 18, 1, 91.99, 75, 11, False, False, False, False, False, False, 0, False, VeriCode))
         ' Coated bypass unit taller than one section.
         Assert.Equal(999999.0, c.subPrixMilazo(5000, 2.95, 850, True, False, True, False, False, False, False, "SV-85/D-182.9", False, False, VeriCode))
+        ' A width that the tables do not list.
+        Assert.Equal(999999.0, c.subPrixMilazo(1829, 2.95, 900, False, False, False, False, False, False, False, "SV-85/D-182.9", False, False, VeriCode))
         ' Section under 12 in.
         Assert.Equal(999999.0, c.subPrixIPE6(254, 2.54, 609.6, 609.6, False, VeriCode))
     End Sub

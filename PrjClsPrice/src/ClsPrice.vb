@@ -124,7 +124,8 @@ L1:
     ''' Prices a plate unit from section height, fin spacing and width in millimetres, using the
     ''' Milazo tables. Tall units are split into HoualsE equal sections, and the rounded price
     ''' of one section is multiplied by that count. A failing VeriCode returns 0. A runtime
-    ''' error, or a coated bypass unit with more than one section, returns 999999.
+    ''' error, a spacing and width the tables do not list, or a coated bypass unit with more
+    ''' than one section, returns 999999.
     ''' </summary>
     Public Function subPrixMilazo(ByVal HauteurMM As Double, ByVal SpacingMM As Double, ByVal sidesMM As Double, ByVal coating As Boolean,
                                   ByVal IsHorizontal As Boolean, ByVal BypassE As Boolean, ByVal BypassS As Boolean, ByVal PLSideChk As Boolean, ByVal PLMiddleChk As Boolean,
@@ -211,6 +212,8 @@ L1:
 
         ' This is the row pitch used to count rows on vertical units.
         LPS = SuggArrayLPS(SpacingMM * 100, sidesMM)
+        ' A pair the tables do not list reads 0 and is not priced.
+        If HighH = 0 Then Return 999999
 
         WaterPSC = 0
 
@@ -605,10 +608,11 @@ L0:
                 ' interpolated between the two. An exact multiple of 8 needs no second column.
                 If MaxLength Mod 8 = 0 Or MaxLength = 32 Then EX3 = 0 Else EX3 = 8
 
-                ' CInt rounds halves to even. Example: MaxLength 12 gives K = 1, so Kit1 reads
-                ' column 8 and Kit2 column 16. Anything up to 8 tubes is clamped to K = 0.51,
-                ' which reads column 8 with no second column.
-                K = ((MaxLength) / 8) - 0.5
+                ' Subtracting 0.49 instead of 0.5 keeps CInt away from exact halves. Example:
+                ' MaxLength 12 gives K = 1.01, so Kit1 reads column 8 and Kit2 column 16, and 24
+                ' gives 2.51, column 24. Anything up to 8 tubes is clamped to K = 0.51, which
+                ' reads column 8 with no second column.
+                K = ((MaxLength) / 8) - 0.49
                 If K < 0.5001 Then
                     K = 0.51
                     EX3 = 0
@@ -802,9 +806,9 @@ L0:
                             T151 = SuggArrayM(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4) * Math.Max(TubeFace, 8) + SuggArrayB(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4)
                         Else
                             FillArrayHeresiteBigStraight()
-                            ' For PC, lengths below 180 in are priced as 180.
+                            ' In the big table, lengths below 180 in are priced as 180.
                             PC = SuggArrayM(CInt(K) * 8, CInt(L) * 2) * Math.Max(Length, 180) + SuggArrayB(CInt(K) * 8, CInt(L) * 2)
-                            PC2 = SuggArrayM(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4) * Math.Max(Length, 60) + SuggArrayB(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4)
+                            PC2 = SuggArrayM(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4) * Math.Max(Length, 180) + SuggArrayB(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4)
 
                             FillArrayHTBigStraight()
                             T15 = SuggArrayM(CInt(K) * 8, CInt(L) * 2) * Math.Max(TubeFace, 8) + SuggArrayB(CInt(K) * 8, CInt(L) * 2)
@@ -815,7 +819,7 @@ L0:
                     Else
                         FillArrayHeresiteBigStraight()
                         PC = SuggArrayM(CInt(K) * 8, CInt(L) * 2) * Math.Max(Length, 180) + SuggArrayB(CInt(K) * 8, CInt(L) * 2)
-                        PC2 = SuggArrayM(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4) * Math.Max(Length, 60) + SuggArrayB(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4)
+                        PC2 = SuggArrayM(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4) * Math.Max(Length, 180) + SuggArrayB(CInt(K) * 8 + EX3, CInt(L) * 2 + EX4)
 
                         FillArrayHTBigStraight()
                         T15 = SuggArrayM(CInt(K) * 8, CInt(L) * 2) * Math.Max(TubeFace, 8) + SuggArrayB(CInt(K) * 8, CInt(L) * 2)
@@ -1068,6 +1072,9 @@ L0:
         price = IIf(VeriCode = "sk4590d/&(mkselkdfs3576¯­][/?sdfg135", price, 999999999)
 
         ' cost breakdown ---------------------------------------------------------------------------------------------------------
+        ' The breakdown is only a record of the price: a folder or file that cannot be written
+        ' leaves the computed price as it is.
+        On Error Resume Next
         Dim desiredDirectory As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Brivanix Pro")
 
         ' Check if the directory exists, if not, create it
@@ -1141,8 +1148,7 @@ L0:
                 ' Values are written unquoted in the current culture's number format, so a
                 ' culture that uses ',' as the decimal separator adds columns. The file is
                 ' overwritten on every call, and its component rows hold the last pass's
-                ' values. Any IO error here jumps to L0, so the call returns 999999 even
-                ' though a price was computed.
+                ' values.
                 writer.WriteLine(String.Format("{0},{1}", record.Item1, record.Item2))
             Next
         End Using
@@ -1151,7 +1157,7 @@ L0:
 
         Return price
 
-' Any runtime error returns 999999, including an out-of-range table index or a CSV write failure.
+' Any runtime error before the breakdown returns 999999, such as an out-of-range table index.
 L0:
         Return 999999
 

@@ -1897,7 +1897,7 @@ Apres:
         ' When the supply would lose more water in one half turn than WaterCap, the removal is
         ' limited and RH2 and E2 are recomputed at the same T2C.
         If massFlow * HalfTurn * dW > WaterCap Then
-            Dim dWmax As Double = Wmax / massFlow / HalfTurn
+            Dim dWmax As Double = WaterCap / massFlow / HalfTurn
             W2 = W1 - dWmax
             RH2 = RelativeHumidity(W2, f2, Ps2, Patm)
             E2 = Enthalpy(T2C, W2)
